@@ -1,0 +1,133 @@
+Public Class FormCopy
+
+    Public Sub New(ByVal myProject As Project)
+        MyBase.New()
+        Me.MyProjectCollection = ProjectIO.LoadProject()
+        Me.MyProjectSetting = ProjectIO.LoadSetting()
+        Me.MyProject = myProject
+        Me.MyProjectName = myProject.ProjectName
+        ' この呼び出しは、Windows フォーム デザイナで必要です。
+        InitializeComponent()
+    End Sub
+
+    Private IsShown As Boolean = False
+    Private MyProjectCollection As ProjectCollection
+    Private MyProject As Project
+    Private MyProjectName As String
+    Private MyProjectSetting As ProjectSetting
+
+    Private Sub MessageDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        SetWindowLocation(Me)
+        ClearControlsContents(Me.Controls)
+
+        ' Duplicates are checked against the list as loaded when the dialog opens.
+        MyProjectCollection = ProjectIO.LoadProject()
+        LabelMessage.Text = Nothing
+        LabelMessage1.Text = MyProjectName
+        TextData12.Text = MyProjectName
+
+        Me.ActiveControl = BtnNo
+    End Sub
+
+    Private Sub MessageDialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+        IsShown = True
+    End Sub
+
+    Private Sub BtnYes_Click(sender As Object, e As EventArgs) Handles BtnYes.Click
+        If Not IsErrorStep1() Then
+            SaveProject()
+            Me.Close()
+        End If
+    End Sub
+
+    Private Sub BtnNo_Click(sender As Object, e As EventArgs) Handles BtnNo.Click
+        Me.Close()
+    End Sub
+
+    Private Sub SaveProject()
+        MyProject.SetUpdateInfo()
+        ' The new name has to be set before CopyDir is built, because the folder is named after
+        ' it.
+        MyProject.ProjectName = TextData12.Text
+
+        Dim CopyDir As String = MyProjectSetting.PfeDataDir + "\" + MyProject.ProjectName
+        Dim DstPathFileName As String
+        Dim SrcPathFileName As String
+        For Each MySaizu As Floor In MyProject.FloorList
+            If String.IsNullOrEmpty(MySaizu.PathValue) Then
+                Continue For
+            End If
+            ' Only the base name is kept, so the four sibling files are found by extension. For
+            ' example, D:\a\F1.PXA gives D:\a\F1 as the source and CopyDir\F1 as the target.
+            SrcPathFileName = IO.Path.GetDirectoryName(MySaizu.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
+            DstPathFileName = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
+
+            If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXA") Then
+                ' Every file goes into the one copy folder, so equal base names from different
+                ' folders share a target. True lets the later copy replace the earlier one.
+                My.Computer.FileSystem.CopyFile(SrcPathFileName + ".PXA", DstPathFileName + ".PXA", True)
+            End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXAB") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileName + ".PXAB", DstPathFileName + ".PXAB", True)
+            End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXAS") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileName + ".PXAS", DstPathFileName + ".PXAS", True)
+            End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileName + ".jpg") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileName + ".jpg", DstPathFileName + ".jpg", True)
+            End If
+            ' The path is set to the .PXA name in the copy folder every time, whatever extension
+            ' it had before and whether or not any file was copied.
+            MySaizu.PathValue = DstPathFileName + ".PXA"
+        Next
+
+        Dim SrcPathFileNameCrude As String
+        Dim DstPathFileNameCrude As String
+        For Each MyCrude As Crude In MyProject.CrudeList
+            If String.IsNullOrEmpty(MyCrude.PathValue) Then
+                Continue For
+            End If
+            SrcPathFileNameCrude = IO.Path.GetDirectoryName(MyCrude.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MyCrude.PathValue)
+            DstPathFileNameCrude = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MyCrude.PathValue)
+            If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".PXA") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".PXA", DstPathFileNameCrude + ".PXA", True)
+            End If
+            MyCrude.PathValue = DstPathFileNameCrude + ".PXA"
+        Next
+    End Sub
+
+    Private Function IsErrorStep1()
+        Dim isError As Boolean = False
+        If String.IsNullOrEmpty(TextData12.Text) Then
+            LabelMessage.Text = "プロジェクト名が指定されていません。"
+            isError = True
+        End If
+        If TextData12.Text = MyProjectName Then
+            LabelMessage.Text = "同じプロジェクト名は指定出来ません。"
+            isError = True
+        End If
+        For Each newProject As Project In MyProjectCollection
+            ' The check is case sensitive, so a name differing only in case passes. An earlier
+            ' message is not overwritten.
+            If Not TextData12.Text.Equals(MyProjectName) AndAlso TextData12.Text.Equals(newProject.ProjectName) Then
+                If isError = False Then
+                    LabelMessage.Text = "指定されたプロジェクト名は、既に登録されています。"
+                End If
+                isError = True
+                Exit For
+            End If
+        Next
+        If isError = False Then
+            LabelMessage.Text = Nothing
+        End If
+        ' This runs on every text change, so Yes stays disabled while the name is invalid.
+        BtnYes.Enabled = Not isError
+
+        Return isError
+    End Function
+
+    Private Sub TextData1_TextChanged(sender As Object, e As EventArgs) Handles TextData12.TextChanged
+        IsErrorStep1()
+    End Sub
+
+End Class
