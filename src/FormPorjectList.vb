@@ -266,7 +266,7 @@ Public Class FormPorjectList
             If Not File.Exists(pathValue) Then
                 Continue For
             End If
-            PictureBox1.ImageLocation = pathValue
+            PictureBox1.ImageLocation = pathValue.Replace("\", Path.DirectorySeparatorChar)
             Exit Sub
         Next
         PictureBox1.Image = PictureBox1.InitialImage
