@@ -301,7 +301,7 @@ Public Class FormExport
         Me.TextExportPath.Text = DirectCast(Microsoft.Win32.Registry.GetValue(Me.RegistryKeyExport, "Path", Nothing), String)
     End Sub
 
-    Private Function DispChildNode(ByVal dataName As String, ByVal pathCheck As Boolean, ByVal pathValue As String) As TreeNode
+    Friend Shared Function DispChildNode(ByVal dataName As String, ByVal pathCheck As Boolean, ByVal pathValue As String) As TreeNode
         Dim pathNode As New TreeNode(dataName)
         ' No companion nodes are listed for an empty path or when pathCheck is True.
         If String.IsNullOrEmpty(pathValue) Then
@@ -452,7 +452,7 @@ Public Class FormExport
     '------------------------------------------------------------
     ' メニューにチェックマークを設定
     '------------------------------------------------------------
-    Private Sub SetChecked(treeNodes As System.Windows.Forms.TreeNodeCollection, nodeChecked As Boolean)
+    Friend Shared Sub SetChecked(treeNodes As System.Windows.Forms.TreeNodeCollection, nodeChecked As Boolean)
         ' Recursion reaches every level, though only level-0 checks are accepted.
         For Each eachNode As TreeNode In treeNodes
             eachNode.Checked = nodeChecked
@@ -463,7 +463,7 @@ Public Class FormExport
     '------------------------------------------------------------
     ' メニューにチェックマークの設定を確認
     '------------------------------------------------------------
-    Private Function ExistChecked(treeNodes As System.Windows.Forms.TreeNodeCollection, nodeChecked As Boolean) As Boolean
+    Friend Shared Function ExistChecked(treeNodes As System.Windows.Forms.TreeNodeCollection, nodeChecked As Boolean) As Boolean
         ' Only this collection is examined, without recursion.
         For Each eachNode As TreeNode In treeNodes
             If eachNode.Checked = nodeChecked Then Return True
