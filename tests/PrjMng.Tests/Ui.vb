@@ -1,0 +1,109 @@
+''' <summary>
+''' Drives the program's windows as a user does: finds controls by name, and answers the modal
+''' dialogs (the program's own forms and the message boxes) in the order they open.
+''' </summary>
+Public Module Ui
+
+    Public ReadOnly DataRoot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Evdera")
+    Public ReadOnly PfeDataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "PfeData")
+
+    ''' <summary>
+    ''' Removes the saved list, the settings and the data folder, so a test starts as a new user.
+    ''' </summary>
+    Public Sub Fresh()
+        For Each folder As String In {DataRoot, PfeDataDir}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
+    End Sub
+
+    Public Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
+        Return CType(parent.Controls.Find(name, True).Single(), T)
+    End Function
+
+    Public Sub Click(ByVal parent As Control, ByVal name As String)
+        Find(Of Button)(parent, name).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each modal dialog that opens meanwhile is handed to the next answer. Fails when
+    ''' an answer is left over.
+    ''' </summary>
+    Public Sub WithDialogs(ByVal action As Action, ParamArray answers() As Action(Of Form))
+        Dim queue As New Queue(Of Action(Of Form))(answers)
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                If queue.Count = 0 Then Return
+                For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                    If form.Modal AndAlso form.Visible AndAlso seen.Add(form) Then
+                        queue.Dequeue()(form)
+                        Return
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+            timer.Dispose()
+        End Try
+        Assert.Empty(queue)
+    End Sub
+
+    ''' <summary>An answer that closes the dialog with the given result, after checking its caption.</summary>
+    Public Function Reply(ByVal caption As String, ByVal result As DialogResult) As Action(Of Form)
+        Return Sub(form)
+                   If caption IsNot Nothing Then Assert.Equal(caption, form.Text)
+                   form.DialogResult = result
+               End Sub
+    End Function
+
+    ''' <summary>An answer that drives the dialog, a form of the program, through the given steps.</summary>
+    Public Function Drive(Of T As Form)(ByVal steps As Action(Of T)) As Action(Of Form)
+        Return Sub(form) steps(Assert.IsType(Of T)(form))
+    End Function
+
+    Public Sub SelectRow(ByVal form As FormPorjectList, ByVal name As String)
+        Dim grid As DataGridView = Find(Of DataGridView)(form, "DgvProjectList")
+        Dim row As DataGridViewRow = grid.Rows.Cast(Of DataGridViewRow)().Single(Function(r) CStr(r.Cells(1).Value) = name)
+        grid.CurrentCell = row.Cells(2)
+    End Sub
+
+    Public Function ShowList() As FormPorjectList
+        Dim form As New FormPorjectList()
+        form.Show()
+        Application.DoEvents()
+        Return form
+    End Function
+
+    Public Function ListRows(ByVal form As FormPorjectList) As List(Of String)
+        Dim grid As DataGridView = Find(Of DataGridView)(form, "DgvProjectList")
+        Return grid.Rows.Cast(Of DataGridViewRow)().Where(Function(r) r.Visible).
+            Select(Function(r) CStr(r.Cells(1).Value)).ToList()
+    End Function
+
+    Public Function NewProject(ByVal name As String, Optional ByVal classfy As String = "") As Project
+        Dim project As New Project(name, "元請" & name)
+        project.ClassfyName = classfy
+        project.AddFloor("F01", "1F")
+        project.AddFloor("G1", "基礎")
+        project.AddCrude("雑工事")
+        Return project
+    End Function
+
+    ''' <summary>Writes a data file with its companions; version mark &HA0, &HB0 or &HC0.</summary>
+    Public Function WriteDataFile(ByVal pathName As String, Optional ByVal mark As Integer = &HC0) As String
+        Directory.CreateDirectory(Path.GetDirectoryName(pathName))
+        File.WriteAllText(pathName, "name" & vbCrLf & ChrW(mark), System.Text.Encoding.Unicode)
+        Dim baseName As String = Path.Combine(Path.GetDirectoryName(pathName), Path.GetFileNameWithoutExtension(pathName))
+        File.WriteAllText(baseName & ".PXAB", "")
+        File.WriteAllText(baseName & ".PXAS", "")
+        Using picture As New System.Drawing.Bitmap(8, 6)
+            picture.Save(baseName & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
+        Return pathName
+    End Function
+
+End Module
