@@ -1071,7 +1071,9 @@ Public Class FormWizard
         Dim iRow As Integer = InsrtFloor(dgv, order, name)
         If isBottom Then
             dgv(1, iRow).ReadOnly = True
-            dgv(1, iRow).Value = False
+            ' Written only when it changes: Mono raises CellValueChanged for an unchanged value
+            ' too, and that would write a DgvHeight row that does not exist yet.
+            If CBool(dgv(1, iRow).Value) Then dgv(1, iRow).Value = False
         Else
             dgv(1, iRow).ReadOnly = False
         End If

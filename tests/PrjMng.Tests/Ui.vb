@@ -31,15 +31,24 @@ Public Module Ui
     Public Sub WithDialogs(ByVal action As Action, ParamArray answers() As Action(Of Form))
         Dim queue As New Queue(Of Action(Of Form))(answers)
         Dim seen As New HashSet(Of Form)
+        Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
-                If queue.Count = 0 Then Return
                 For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If form.Modal AndAlso form.Visible AndAlso seen.Add(form) Then
-                        queue.Dequeue()(form)
-                        Return
+                    If Not (form.Modal AndAlso form.Visible AndAlso seen.Add(form)) Then Continue For
+                    If failure Is Nothing AndAlso queue.Count > 0 Then
+                        Try
+                            queue.Dequeue()(form)
+                            Return
+                        Catch ex As Exception
+                            failure = ex
+                        End Try
                     End If
+                    ' After a failed answer, or with no answer left, every dialog is cancelled.
+                    seen.Remove(form)
+                    form.DialogResult = DialogResult.Cancel
+                    Return
                 Next
             End Sub
         timer.Start()
@@ -49,6 +58,7 @@ Public Module Ui
             timer.Stop()
             timer.Dispose()
         End Try
+        If failure IsNot Nothing Then Throw New Exception("A dialog's answer failed", failure)
         Assert.Empty(queue)
     End Sub
 
@@ -87,6 +97,7 @@ Public Module Ui
     Public Function NewProject(ByVal name As String, Optional ByVal classfy As String = "") As Project
         Dim project As New Project(name, "元請" & name)
         project.ClassfyName = classfy
+        project.FloorUp = 1
         project.AddFloor("F01", "1F")
         project.AddFloor("G1", "基礎")
         project.AddCrude("雑工事")
