@@ -193,7 +193,7 @@ Public Class FormPorjectList
 
         Select Case form.ShowDialog()
             Case DialogResult.Yes
-            Case DialogResult.No
+            Case DialogResult.No, DialogResult.Cancel
                 Exit Sub
 
         End Select

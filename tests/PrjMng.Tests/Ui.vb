@@ -30,6 +30,8 @@ Public Module Ui
     ''' </summary>
     Public Sub WithDialogs(ByVal action As Action, ParamArray answers() As Action(Of Form))
         Dim queue As New Queue(Of Action(Of Form))(answers)
+        ' A dialog opened by an answer is answered from the same queue. The answer runs posted
+        ' to the dialog, not inside Tick: Mono does not raise Tick again while a handler runs.
         Dim seen As New HashSet(Of Form)
         Dim failure As Exception = Nothing
         Dim timer As New Timer With {.Interval = 50}
@@ -38,16 +40,20 @@ Public Module Ui
                 For Each form As Form In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not (form.Modal AndAlso form.Visible AndAlso seen.Add(form)) Then Continue For
                     If failure Is Nothing AndAlso queue.Count > 0 Then
-                        Try
-                            queue.Dequeue()(form)
-                            Return
-                        Catch ex As Exception
-                            failure = ex
-                        End Try
+                        Dim answer As Action(Of Form) = queue.Dequeue()
+                        form.BeginInvoke(
+                            Sub()
+                                Try
+                                    answer(form)
+                                Catch ex As Exception
+                                    failure = ex
+                                    form.DialogResult = DialogResult.Cancel
+                                End Try
+                            End Sub)
+                    Else
+                        ' After a failed answer, or with no answer left, every dialog is cancelled.
+                        form.DialogResult = DialogResult.Cancel
                     End If
-                    ' After a failed answer, or with no answer left, every dialog is cancelled.
-                    seen.Remove(form)
-                    form.DialogResult = DialogResult.Cancel
                     Return
                 Next
             End Sub
@@ -57,6 +63,11 @@ Public Module Ui
         Finally
             timer.Stop()
             timer.Dispose()
+            ' The program leaves its dialogs to the finalizer, which under Mono lays out the
+            ' owner window from the finalizer thread; they are disposed here instead.
+            For Each form As Form In seen
+                form.Dispose()
+            Next
         End Try
         If failure IsNot Nothing Then Throw New Exception("A dialog's answer failed", failure)
         Assert.Empty(queue)
@@ -115,6 +126,11 @@ Public Module Ui
             picture.Save(baseName & ".jpg", System.Drawing.Imaging.ImageFormat.Jpeg)
         End Using
         Return pathName
+    End Function
+
+    ''' <summary>The text of a message box (Mono's MessageBoxForm keeps it in msgbox_text).</summary>
+    Public Function MessageText(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
     End Function
 
 End Module

@@ -1,0 +1,72 @@
+''' <summary>
+''' Copying a project through FormCopy (job 12).
+''' </summary>
+Public Class CopyTests
+
+    <Fact>
+    Public Sub CopyAddsTheProjectWithItsFilesUnderTheNewName()
+        Fresh()
+        Dim a As Project = NewProject("A")
+        a.FloorList(0).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "A", "1F.PXA"))
+        a.CrudeList(0).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "A", "雑工事.PXA"))
+        ProjectIO.SaveProject(New ProjectCollection From {a})
+        Dim form As FormPorjectList = ShowList()
+        WithDialogs(Sub() Click(form, "BtnCopy"),
+            Drive(Of FormCopy)(
+                Sub(copy)
+                    Find(Of TextBox)(copy, "TextData12").Text = "B"
+                    Click(copy, "BtnYes")
+                End Sub))
+        Assert.Equal({"A", "B"}, ListRows(form))
+        form.Close()
+        Dim copied As Project = ProjectIO.LoadProject()(1)
+        Assert.Equal("B", copied.ProjectName)
+        Assert.Equal("元請A", copied.MotoukeName)
+        For Each extension As String In {".PXA", ".PXAB", ".PXAS", ".jpg"}
+            Assert.True(File.Exists(Path.Combine(PfeDataDir, "B", "1F" & extension)), extension)
+        Next
+        ' The crude item takes its data file only.
+        Assert.True(File.Exists(Path.Combine(PfeDataDir, "B", "雑工事.PXA")))
+        Assert.False(File.Exists(Path.Combine(PfeDataDir, "B", "雑工事.PXAB")))
+        Assert.Equal(Path.Combine(PfeDataDir, "B", "1F.PXA"), copied.FloorList(0).PathValue.Replace("\", "/"))
+        Assert.Equal(Path.Combine(PfeDataDir, "A", "1F.PXA"), ProjectIO.LoadProject()(0).FloorList(0).PathValue)
+    End Sub
+
+    <Fact>
+    Public Sub NameMustBeGivenNewAndFree()
+        Fresh()
+        ProjectIO.SaveProject(New ProjectCollection From {NewProject("A"), NewProject("B")})
+        Dim form As FormPorjectList = ShowList()
+        WithDialogs(Sub() Click(form, "BtnCopy"),
+            Drive(Of FormCopy)(
+                Sub(copy)
+                    Dim name As TextBox = Find(Of TextBox)(copy, "TextData12")
+                    Dim message As Label = Find(Of Label)(copy, "LabelMessage")
+                    Dim yes As Button = Find(Of Button)(copy, "BtnYes")
+                    Assert.Equal("A", name.Text)
+                    Assert.Equal("同じプロジェクト名は指定出来ません。", message.Text)
+                    Assert.False(yes.Enabled)
+                    name.Text = ""
+                    Assert.Equal("プロジェクト名が指定されていません。", message.Text)
+                    name.Text = "B"
+                    Assert.Equal("指定されたプロジェクト名は、既に登録されています。", message.Text)
+                    Assert.False(yes.Enabled)
+                    name.Text = "b"
+                    Assert.True(yes.Enabled)
+                    Click(copy, "BtnNo")
+                End Sub))
+        Assert.Equal({"A", "B"}, ListRows(form))
+        form.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ClosingTheCopyWindowAddsNothing()
+        Fresh()
+        ProjectIO.SaveProject(New ProjectCollection From {NewProject("A")})
+        Dim form As FormPorjectList = ShowList()
+        WithDialogs(Sub() Click(form, "BtnCopy"), Drive(Of FormCopy)(Sub(copy) copy.Close()))
+        Assert.Equal({"A"}, ListRows(form))
+        form.Close()
+    End Sub
+
+End Class
