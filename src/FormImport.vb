@@ -89,11 +89,7 @@ Public Class FormImport
     ' インポート開始
     '------------------------------------------------------------
     Private Sub BtnImport_Click(sender As System.Object, e As System.EventArgs) Handles BtnImport.Click
-        If String.IsNullOrEmpty(Me.TextImportPath.Text) Then
-            Call MessageDialog.Show({"インポート元が指定されていません。"}, "プロジェクトのインポート",
-                                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
-            Exit Sub
-        End If
+        ' Without a file or a checked project the button is disabled (TreeViewProject_AfterCheck).
         Select Case MessageDialog.Show({"指定されたプロジェクトのインポートを行います。", "よろしいですか？"},
                                        "プロジェクトのインポート",
                                        MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)

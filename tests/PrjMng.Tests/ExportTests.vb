@@ -112,4 +112,78 @@ Public Class ExportTests
         Assert.False(File.Exists(xml))
     End Sub
 
+    <Fact>
+    Public Sub ImportCopiesTheFilesAndAddsTheNewProjects()
+        Fresh()
+        If Directory.Exists(OutDir) Then Directory.Delete(OutDir, True)
+        Dim a As Project = Project("A")
+        a.CrudeList(0).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "A", "雑工事.PXA"))
+        File.Delete(Path.Combine(PfeDataDir, "A", "1F.PXAS"))
+        Dim xml As String = Path.Combine(OutDir, "out.xml")
+        ProjectIO.SaveProject(New ProjectCollection From {a, Project("B")})
+        Dim form As FormPorjectList = ShowList()
+        ExportFrom(form,
+                   Sub(export)
+                       Find(Of TextBox)(export, "TextExportPath").Text = xml
+                       Click(export, "BtnExport")
+                   End Sub,
+                   Reply("プロジェクトのエクスポート", DialogResult.Yes),
+                   Reply("プロジェクトのエクスポート", DialogResult.OK))
+        form.Close()
+        Fresh()
+        ProjectIO.SaveProject(New ProjectCollection From {NewProject("B")})
+        form = ShowList()
+        WithDialogs(Sub() Click(form, "BtnImport"),
+                    Drive(Of FormImport)(
+                        Sub(import)
+                            Find(Of TextBox)(import, "TextImportPath").Text = xml
+                            Dim tree As TreeView = Find(Of TreeView)(import, "TreeViewProject")
+                            Assert.Equal({"A", "B"}, tree.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                            Dim files As TreeNodeCollection = tree.Nodes(0).Nodes(0).Nodes
+                            Assert.Equal(Drawing.Color.Black, files(1).ForeColor)
+                            Assert.Equal(Drawing.Color.LightPink, files(2).ForeColor)
+                            Click(import, "BtnImport")
+                        End Sub),
+                    Reply("プロジェクトのインポート", DialogResult.Yes),
+                    Sub(done)
+                        Assert.Contains("既に登録されているため、インポートしませんでした : B", MessageText(done))
+                        done.DialogResult = DialogResult.OK
+                    End Sub)
+        Assert.Equal({"B", "A"}, ListRows(form))
+        form.Close()
+        Dim imported As Project = ProjectIO.LoadProject()(1)
+        Assert.Equal(Path.Combine(PfeDataDir, "A", "1F.PXA"), imported.FloorList(0).PathValue.Replace("\", "/"))
+        Assert.Equal("", imported.FloorList(1).PathValue)
+        For Each name As String In {"1F.PXA", "1F.PXAB", "1F.jpg", "雑工事.PXA", "雑工事.PXAS"}
+            Assert.True(File.Exists(Path.Combine(PfeDataDir, "A", name)), name)
+        Next
+        Assert.False(File.Exists(Path.Combine(PfeDataDir, "A", "1F.PXAS")))
+        Assert.False(Directory.Exists(Path.Combine(PfeDataDir, "B")))
+    End Sub
+
+    <Fact>
+    Public Sub ImportNeedsAFileAndACheckAndCloseAddsNothing()
+        Fresh()
+        If Directory.Exists(OutDir) Then Directory.Delete(OutDir, True)
+        ProjectIO.SaveProject(New ProjectCollection From {Project("A")}, Path.Combine(OutDir, "out.xml"))
+        ProjectIO.SaveProject(New ProjectCollection From {NewProject("B")})
+        Dim form As FormPorjectList = ShowList()
+        WithDialogs(Sub() Click(form, "BtnImport"),
+                    Drive(Of FormImport)(
+                        Sub(import)
+                            Dim path As TextBox = Find(Of TextBox)(import, "TextImportPath")
+                            Assert.Equal("", path.Text)
+                            Assert.False(Find(Of Button)(import, "BtnImport").Enabled)
+                            path.Text = IO.Path.Combine(OutDir, "out.xml")
+                            Assert.True(Find(Of Button)(import, "BtnImport").Enabled)
+                            Click(import, "BtnAllDeselect")
+                            Assert.False(Find(Of Button)(import, "BtnImport").Enabled)
+                            Click(import, "BtnAllSelect")
+                            Click(import, "BtnClose")
+                        End Sub))
+        Assert.Equal({"B"}, ListRows(form))
+        form.Close()
+        Assert.Equal({"B"}, ProjectIO.LoadProject().Select(Function(p) p.ProjectName))
+    End Sub
+
 End Class

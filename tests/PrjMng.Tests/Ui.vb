@@ -8,9 +8,11 @@ Public Module Ui
     Public ReadOnly PfeDataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "PfeData")
 
     ''' <summary>
-    ''' Removes the saved list, the settings and the data folder, so a test starts as a new user.
+    ''' Removes the saved list, the settings, the data folder and the remembered paths, so a test
+    ''' starts as a new user.
     ''' </summary>
     Public Sub Fresh()
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Evdera", False)
         For Each folder As String In {DataRoot, PfeDataDir}
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Next
