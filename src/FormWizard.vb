@@ -306,6 +306,9 @@ Public Class FormWizard
     Private Sub DgvFloor_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvFloor.Enter, DgvCrude.Enter
         Dim dgv As DataGridView = CType(sender, DataGridView)
         Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
+        ' Mono raises Enter again when the grid's own editing control takes the focus; moving the
+        ' current cell then would restart the edit in an endless round.
+        If dgv.IsCurrentCellInEditMode Then Return
         ' When Shift is held the grid was entered by Shift+Tab, so the cursor starts at the last
         ' cell instead of the first.
         If (System.Windows.Forms.Control.ModifierKeys And Keys.Shift) <> Keys.Shift Then
@@ -536,6 +539,9 @@ Public Class FormWizard
     Private Sub DgvHeight_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvHeight.Enter
         Dim dgv As DataGridView = CType(sender, DataGridView)
         Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
+        ' Mono raises Enter again when the grid's own editing control takes the focus; moving the
+        ' current cell then would restart the edit in an endless round.
+        If dgv.IsCurrentCellInEditMode Then Return
         If (Control.ModifierKeys And Keys.Shift) <> Keys.Shift Then
             dgv.CurrentCell = dgv.Item(0, 0)
             dgv.CurrentCell.Selected = True
