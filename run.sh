@@ -8,13 +8,20 @@ if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:99
   pgrep -x Xvfb >/dev/null || { Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
 fi
-if ! lpstat -d 2>/dev/null | grep -q 'system default destination'; then
+if ! lpstat -d 2>/dev/null | grep -q '^system default destination'; then
   pgrep -x cupsd >/dev/null || { cupsd; sleep 2; }
   lpadmin -p PDF -v cups-pdf:/ -E -P /usr/share/ppd/cups-pdf/CUPS-PDF_opt.ppd
   lpadmin -d PDF
 fi
+# The stand-ins (stubs/): the shell's installed-programs folder lists the subfolders of
+# PRJMNG_PROGRAMS; its DLL lies beside PrjMng.exe.
+export PRJMNG_PROGRAMS="${PRJMNG_PROGRAMS:-$PWD/stubs/bin/programs}"
+mkdir -p "$PRJMNG_PROGRAMS"
+dotnet build stubs/Shell -v q -nologo >/dev/null
+stubs() { cp stubs/Shell/bin/Debug/Shell.Application.Stub.dll "$1"; }
 if [ "${1:-}" = test ]; then
   dotnet build tests/PrjMng.Tests -v q -nologo
+  stubs tests/PrjMng.Tests/bin/Debug
   out=$(mktemp)
   # The tests keep their list, settings and data in a home of their own.
   HOME=$(mktemp -d) mono "$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
@@ -25,5 +32,6 @@ if [ "${1:-}" = test ]; then
   [ -n "$summary" ] && [ "$failed" = 0 ] && [ "$errors" = 0 ]
 else
   dotnet build src -v q -nologo
+  stubs src/bin/Debug
   mono src/bin/Debug/PrjMng.exe
 fi
