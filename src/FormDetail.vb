@@ -579,7 +579,7 @@ Public Class FormDetail
             'プロセスが終了するまで待機
             p2.WaitForExit()
             'データグリッドビューの階表示情報を復元しながら再描画
-            Dim resIndex = DgvFloor.FirstDisplayedCell.RowIndex
+            Dim resIndex = DgvFloor.FirstDisplayedScrollingRowIndex
             LoadProject()
             DgvFloor.FirstDisplayedScrollingRowIndex = resIndex
             DgvFloor.CurrentCell = DgvFloor(e.ColumnIndex, e.RowIndex)         'フォーカス再設定
@@ -629,7 +629,7 @@ Public Class FormDetail
             If workData = "雑工事" Then
                 psi.Arguments = String.Format("/m /l:0 /h:{0} /n:{1} {2}", "0", DoubleQuotation & MyProject.ProjectName & dataName & DoubleQuotation, DoubleQuotation & pathName & DoubleQuotation)
             End If
-            Dim resIndex = DgvFloor.FirstDisplayedCell.RowIndex
+            Dim resIndex = DgvFloor.FirstDisplayedScrollingRowIndex
             Dim p As Process = System.Diagnostics.Process.Start(psi)
             p.WaitForExit()
             'データグリッドビューの階表示情報を復元しながら再描画

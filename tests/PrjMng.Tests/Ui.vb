@@ -5,6 +5,8 @@
 Public Module Ui
 
     Public ReadOnly DataRoot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Evdera")
+    ''' <summary>The installed-programs folder that run.sh fills with the stand-in programs.</summary>
+    Public ReadOnly InstalledPrograms As String = Environment.GetEnvironmentVariable("PRJMNG_PROGRAMS")
     Public ReadOnly PfeDataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "PfeData")
 
     ''' <summary>
@@ -134,5 +136,11 @@ Public Module Ui
     Public Function MessageText(ByVal box As Form) As String
         Return CStr(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
     End Function
+
+    ''' <summary>A double-click on a grid cell, as the grid raises it.</summary>
+    Public Sub DoubleClick(ByVal grid As DataGridView, ByVal column As Integer, ByVal row As Integer)
+        grid.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(grid, New Object() {New DataGridViewCellEventArgs(column, row)})
+    End Sub
 
 End Module
