@@ -380,6 +380,7 @@ Public Class FormDetail
         '-----------------------'
         Dim formNameList As FormNameList = New FormNameList(MyProject)
         Dim result As DialogResult = formNameList.ShowDialog()
+        formNameList.Dispose()
         Select Case result
             Case DialogResult.OK
             Case DialogResult.Cancel

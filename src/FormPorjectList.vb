@@ -50,7 +50,11 @@ Public Class FormPorjectList
 
         Dim form As FormWizard
         form = New FormWizard(project)
-        Select Case form.ShowDialog()
+        ' Disposed at once: under Mono a dialog left to the finalizer lays out its owner from the
+        ' finalizer thread and ends the program.
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case Windows.Forms.DialogResult.Cancel
                 Exit Sub
         End Select
@@ -76,7 +80,9 @@ Public Class FormPorjectList
         Dim form As FormDetail
         form = New FormDetail(MyProjectCollection(rowNo))
 
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.OK
             Case DialogResult.Cancel
                 DispProject(rowNo)
@@ -112,7 +118,9 @@ Public Class FormPorjectList
         Dim form As FormWizard
         form = New FormWizard(project, True)
 
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.OK
             Case DialogResult.Cancel
                 Exit Sub
@@ -191,7 +199,9 @@ Public Class FormPorjectList
         Dim form As FormCopy
         form = New FormCopy(project)
 
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.Yes
             Case DialogResult.No, DialogResult.Cancel
                 Exit Sub
@@ -208,7 +218,9 @@ Public Class FormPorjectList
         '環境設定フォームの呼び出し
         Dim form As FormSetting
         form = New FormSetting()
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.OK
             Case DialogResult.Cancel
         End Select
@@ -220,7 +232,9 @@ Public Class FormPorjectList
         Dim form As FormImport
         ' The live collection is passed in as is. It is saved and redisplayed only on OK.
         form = New FormImport(MyProjectCollection)
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.OK
                 SaveProject()
                 DispProject(0)
@@ -233,7 +247,9 @@ Public Class FormPorjectList
         'エクスポート画面の呼び出し
         Dim form As FormExport
         form = New FormExport(MyProjectCollection)
-        Select Case form.ShowDialog()
+        Dim result As DialogResult = form.ShowDialog()
+        form.Dispose()
+        Select Case result
             Case DialogResult.OK
             Case DialogResult.Cancel
         End Select

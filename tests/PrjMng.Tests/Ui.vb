@@ -67,11 +67,6 @@ Public Module Ui
         Finally
             timer.Stop()
             timer.Dispose()
-            ' The program leaves its dialogs to the finalizer, which under Mono lays out the
-            ' owner window from the finalizer thread; they are disposed here instead.
-            For Each form As Form In seen
-                form.Dispose()
-            Next
         End Try
         If failure IsNot Nothing Then Throw New Exception("A dialog's answer failed", failure)
         Assert.Empty(queue)
