@@ -92,6 +92,15 @@ Public Class FormCopy
             If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".PXA") Then
                 My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".PXA", DstPathFileNameCrude + ".PXA", True)
             End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".PXAB") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".PXAB", DstPathFileNameCrude + ".PXAB", True)
+            End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".PXAS") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".PXAS", DstPathFileNameCrude + ".PXAS", True)
+            End If
+            If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".jpg") Then
+                My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".jpg", DstPathFileNameCrude + ".jpg", True)
+            End If
             MyCrude.PathValue = DstPathFileNameCrude + ".PXA"
         Next
     End Sub

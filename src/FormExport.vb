@@ -250,7 +250,7 @@ Public Class FormExport
         TextRenderer.DrawText _
             (e.Graphics _
              , e.Node.Text _
-             , e.Node.NodeFont _
+             , If(e.Node.NodeFont, treeView.Font) _
              , New Point(e.Bounds.X, e.Bounds.Y + 1) _
              , e.Node.ForeColor _
         )

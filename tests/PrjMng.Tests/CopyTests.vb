@@ -22,12 +22,11 @@ Public Class CopyTests
         Dim copied As Project = ProjectIO.LoadProject()(1)
         Assert.Equal("B", copied.ProjectName)
         Assert.Equal("元請A", copied.MotoukeName)
-        For Each extension As String In {".PXA", ".PXAB", ".PXAS", ".jpg"}
-            Assert.True(File.Exists(Path.Combine(PfeDataDir, "B", "1F" & extension)), extension)
+        For Each name As String In {"1F", "雑工事"}
+            For Each extension As String In {".PXA", ".PXAB", ".PXAS", ".jpg"}
+                Assert.True(File.Exists(Path.Combine(PfeDataDir, "B", name & extension)), name & extension)
+            Next
         Next
-        ' The crude item takes its data file only.
-        Assert.True(File.Exists(Path.Combine(PfeDataDir, "B", "雑工事.PXA")))
-        Assert.False(File.Exists(Path.Combine(PfeDataDir, "B", "雑工事.PXAB")))
         Assert.Equal(Path.Combine(PfeDataDir, "B", "1F.PXA"), copied.FloorList(0).PathValue.Replace("\", "/"))
         Assert.Equal(Path.Combine(PfeDataDir, "A", "1F.PXA"), ProjectIO.LoadProject()(0).FloorList(0).PathValue)
     End Sub

@@ -34,6 +34,9 @@ Public Class ExportTests
                        Dim files As TreeNodeCollection = tree.Nodes(0).Nodes(0).Nodes
                        Assert.Equal(Drawing.Color.LightPink, files(3).ForeColor)
                        Assert.Equal(Drawing.Color.Black, files(0).ForeColor)
+                       ' Every level is drawn: the nodes have no font of their own.
+                       tree.ExpandAll()
+                       tree.Refresh()
                        Find(Of TextBox)(export, "TextExportPath").Text = xml
                        Find(Of CheckBox)(export, "CheckBox2").Checked = True
                        Click(export, "BtnExport")
