@@ -15,14 +15,14 @@ if ! lpstat -d 2>/dev/null | grep -q '^system default destination'; then
 fi
 # The stand-ins (stubs/): the shell's installed-programs folder lists the subfolders of
 # PRJMNG_PROGRAMS, its DLL lies beside PrjMng.exe; the estimating program and its viewer are
-# installed there, one folder a version.
+# installed there, one folder a version, named as ProjectSetting.IsPfeInstalled looks for them.
 export PRJMNG_PROGRAMS="${PRJMNG_PROGRAMS:-$PWD/stubs/bin/programs}"
 dotnet build stubs/Shell -v q -nologo >/dev/null
 dotnet build stubs/Pw -v q -nologo >/dev/null
-for version in 10 11 12; do
-  mkdir -p "$PRJMNG_PROGRAMS/ひらいだしくん$version"
-  cp stubs/Pw/bin/Debug/Pw.exe "$PRJMNG_PROGRAMS/ひらいだしくん$version/Pw$version.exe"
-  cp stubs/Pw/bin/Debug/Pw.exe "$PRJMNG_PROGRAMS/ひらいだしくん$version/PWVIEW.exe"
+for name in $(grep -o 'IsInstalledApplication("[^"]*")' src/ProjectSetting.vb | cut -d'"' -f2); do
+  mkdir -p "$PRJMNG_PROGRAMS/$name"
+  cp stubs/Pw/bin/Debug/Pw.exe "$PRJMNG_PROGRAMS/$name/Pw${name: -2}.exe"
+  cp stubs/Pw/bin/Debug/Pw.exe "$PRJMNG_PROGRAMS/$name/PWVIEW.exe"
 done
 stubs() { cp stubs/Shell/bin/Debug/Shell.Application.Stub.dll "$1"; }
 if [ "${1:-}" = test ]; then

@@ -9,7 +9,7 @@ Public NotInheritable Class FormDelete
     Public Shared Function Show(ByVal projectName As String) As DialogResult
         Return MessageDialog.Show({projectName,
                                    "指定されたプロジェクトを削除します。",
-                                   "（関連するひらいだしくんのデータファイルも削除されます）",
+                                   "（関連するデータファイルも削除されます）",
                                    "よろしいですか？"},
                                   "プロジェクトの削除",
                                   MessageBoxButtons.YesNo,

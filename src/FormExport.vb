@@ -2,7 +2,7 @@ Public Class FormExport
     ''' <summary>
     ''' The "Path" value under this current-user key holds the last export file.
     ''' </summary>
-    Private ReadOnly RegistryKeyExport As String = "HKEY_CURRENT_USER\Software\Evdera\ひらいだしくん Manager\Export"      'レジストリのキー値（エクスポート）
+    Friend Shared ReadOnly RegistryKeyExport As String = "HKEY_CURRENT_USER\Software\Evdera\ひらいだしくん Manager\Export"      'レジストリのキー値（エクスポート）
 
     Private MySrcProjectCollection As ProjectCollection     'プロジェクトコレクション（入力）
     ''' <summary>

@@ -1,8 +1,8 @@
 Public Class FormImport
     ''' <summary>
-    ''' The "Path" value under this current-user key holds the last imported file.
+    ''' The "Path" value under this current-user key, beside FormExport's, holds the last imported file.
     ''' </summary>
-    Private ReadOnly RegistryKeyImport As String = "HKEY_CURRENT_USER\Software\Evdera\ひらいだしくん Manager\Import"      'レジストリのキー値（インポート）
+    Private ReadOnly RegistryKeyImport As String = FormExport.RegistryKeyExport.Substring(0, FormExport.RegistryKeyExport.LastIndexOf("\"c)) & "\Import"      'レジストリのキー値（インポート）
 
     Private MyDstProjectCollection As ProjectCollection     'プロジェクトコレクション（取込先）
     Private MySrcProjectCollection As ProjectCollection     'プロジェクトコレクション（インポートファイル）

@@ -26,7 +26,7 @@ Public Class DetailTests
                     Assert.Equal("", crudes(1, 0).ErrorText)
                     ' No program path is set for version 12, so the label is red.
                     Dim version As Label = Find(Of Label)(detail, "LabelPfeVersion")
-                    Assert.Equal("ひらいだしくん Ver 12", version.Text)
+                    Assert.EndsWith(" Ver 12", version.Text)
                     Assert.Equal(Drawing.Color.Red, version.BackColor)
                     Assert.Equal("一行目" & vbCrLf & "二行目", Find(Of TextBox)(detail, "TextMemo").Text)
                     Dim crudePanel As Panel = Find(Of Panel)(detail, "PanelCrude")

@@ -4,7 +4,7 @@
 ''' </summary>
 Public Class LaunchTests
 
-    Private Shared ReadOnly Pw12 As String = Path.Combine(InstalledPrograms, "ひらいだしくん12", "Pw12.exe")
+    Private Shared ReadOnly Pw12 As String = Directory.GetFiles(InstalledPrograms, "Pw12.exe", SearchOption.AllDirectories).Single()
 
     ''' <summary>Project A: 2F, 1F, 土間 and 基礎, and 雑工事, with version 12's program set.</summary>
     Private Shared Function Prepare(Optional ByVal program As String = Nothing) As Project
@@ -29,6 +29,14 @@ Public Class LaunchTests
         WithDialogs(Sub() Click(form, "BtnOpen"), answers.ToArray())
         form.Close()
     End Sub
+
+    ''' <summary>An answer to a prompt of the program's start, whose caption ends in の起動.</summary>
+    Private Shared Function Starting(ByVal result As DialogResult) As Action(Of Form)
+        Return Sub(form)
+                   Assert.EndsWith("の起動", form.Text)
+                   form.DialogResult = result
+               End Sub
+    End Function
 
     Private Shared Function Floors(ByVal detail As FormDetail) As DataGridView
         Return Find(Of DataGridView)(detail, "DgvFloor")
@@ -73,9 +81,9 @@ Public Class LaunchTests
                 Assert.Equal("", Floors(detail)(1, 3).Value)
                 Click(detail, "BtnClose")
             End Sub,
-            Reply("ひらいだしくんの起動", DialogResult.No),
-            Reply("ひらいだしくんの起動", DialogResult.OK),
-            Reply("ひらいだしくんの起動", DialogResult.Cancel))
+            Starting(DialogResult.No),
+            Starting(DialogResult.OK),
+            Starting(DialogResult.Cancel))
         ' The stand-in writes new data with its own version mark and the project and floor name.
         Assert.Equal(12, ProjectIO._CheckPXAVersion(Data("2F.PXA")))
         Assert.StartsWith("A2F" & vbCrLf, File.ReadAllText(Data("2F.PXA"), System.Text.Encoding.Unicode))
@@ -98,8 +106,8 @@ Public Class LaunchTests
                 Assert.Equal("その他.PXA", crudes(1, 1).Value)
                 Click(detail, "BtnClose")
             End Sub,
-            Reply("ひらいだしくんの起動", DialogResult.OK),
-            Reply("ひらいだしくんの起動", DialogResult.OK))
+            Starting(DialogResult.OK),
+            Starting(DialogResult.OK))
         Assert.True(File.Exists(Data("雑工事.PXAB")))
         Assert.False(File.Exists(Data("その他.PXA")))
     End Sub
@@ -148,8 +156,8 @@ Public Class LaunchTests
                 DoubleClick(Floors(detail), 0, 1)
                 Click(detail, "BtnClose")
             End Sub,
-            Reply("ひらいだしくんの起動", DialogResult.Yes),
-            Reply("ひらいだしくんの起動", DialogResult.Yes))
+            Starting(DialogResult.Yes),
+            Starting(DialogResult.Yes))
         Assert.Equal("", File.ReadAllText(Data("土間.PXAB")))
         Assert.True(File.Exists(Data("1F.PXA")))
         Assert.Equal("", File.ReadAllText(Data("1F.PXAB")))
@@ -191,10 +199,10 @@ Public Class LaunchTests
                 Click(detail, "BtnClose")
             End Sub,
             Sub(message)
-                Assert.Contains("ひらいだしくんのアプリケーションが見つかりません。", MessageText(message))
+                Assert.Contains("のアプリケーションが見つかりません。", MessageText(message))
                 message.DialogResult = DialogResult.OK
             End Sub,
-            Reply("ひらいだしくんの起動", DialogResult.OK))
+            Starting(DialogResult.OK))
         Assert.False(Directory.Exists(Path.Combine(PfeDataDir, "A")))
     End Sub
 

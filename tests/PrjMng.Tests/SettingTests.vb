@@ -5,6 +5,12 @@
 Public Class SettingTests
 
     Private Shared ReadOnly Programs As String = Path.Combine(Path.GetTempPath(), "PrjMngPrograms")
+    ''' <summary>The names of the program folders that run.sh made, one a version.</summary>
+    Private Shared ReadOnly Installed As String() = Directory.GetDirectories(InstalledPrograms).Select(Function(folder) Path.GetFileName(folder)).ToArray()
+
+    Private Shared Function Folder(ByVal version As Integer) As String
+        Return Installed.Single(Function(name) name.EndsWith(version.ToString()))
+    End Function
 
     ''' <summary>Installs the named program folders (each with its PwNN.exe) for this test only.</summary>
     Private Shared Function Install(ParamArray versions() As Integer) As Dictionary(Of Integer, String)
@@ -12,7 +18,7 @@ Public Class SettingTests
         Environment.SetEnvironmentVariable("PRJMNG_PROGRAMS", Programs)
         Dim exes As New Dictionary(Of Integer, String)
         For Each version As Integer In versions
-            Dim dir As String = Path.Combine(Programs, "ひらいだしくん" & version)
+            Dim dir As String = Path.Combine(Programs, Folder(version))
             Directory.CreateDirectory(dir)
             exes(version) = Path.Combine(dir, "Pw" & version & ".exe")
             File.WriteAllText(exes(version), "")
@@ -102,7 +108,8 @@ Public Class SettingTests
                 Click(setting, "BtnCancel")
             End Sub,
             Sub(message)
-                Assert.StartsWith(Path.Combine(Programs, "none.exe") & vbCrLf & "ひらいだしくんのアプリケーションが見つかりません。", MessageText(message))
+                Assert.StartsWith(Path.Combine(Programs, "none.exe") & vbCrLf, MessageText(message))
+                Assert.Contains("のアプリケーションが見つかりません。", MessageText(message))
                 message.DialogResult = DialogResult.OK
             End Sub)
         form.Close()
@@ -114,8 +121,10 @@ Public Class SettingTests
         Fresh()
         Install(10, 11, 12)
         Dim old As New ProjectSetting()
+        ' The standard paths of version 12 lie beside the path that a new setting starts with.
+        Dim standard As String = old.PfeExePath
         old.PfeExePath = "/opt/old/Pw11.exe"
-        old.PfeExePath12 = "\Evdera\Pfe12\pw12lt.EXE"
+        old.PfeExePath12 = standard.Replace("Pw12.exe", "pw12lt.EXE")
         ProjectIO.SaveSetting(old)
         Dim form As FormPorjectList = ShowList()
         InSettings(form,
@@ -127,10 +136,10 @@ Public Class SettingTests
                 Assert.Equal("/opt/old/Pw11.exe", Find(Of TextBox)(setting, "TextPfeExePath11").Text)
                 Assert.True(Find(Of TextBox)(setting, "TextPfeExePath11").Enabled)
                 Assert.True(Find(Of RadioButton)(setting, "RadioLT12").Checked)
-                Assert.Equal("\Evdera\Pfe12\Pw12LT.exe", Find(Of TextBox)(setting, "TextPfeExePath12").Text)
+                Assert.Equal(standard.Replace("Pw12.exe", "Pw12LT.exe"), Find(Of TextBox)(setting, "TextPfeExePath12").Text)
                 Assert.False(Find(Of TextBox)(setting, "TextPfeExePath12").Enabled)
                 Find(Of RadioButton)(setting, "RadioEX12").Checked = True
-                Assert.Equal("\Evdera\Pfe12\Pw12EX.exe", Find(Of TextBox)(setting, "TextPfeExePath12").Text)
+                Assert.Equal(standard.Replace("Pw12.exe", "Pw12EX.exe"), Find(Of TextBox)(setting, "TextPfeExePath12").Text)
                 Click(setting, "BtnCancel")
             End Sub)
         form.Close()
@@ -156,9 +165,9 @@ Public Class SettingTests
         Install()
         Dim setting As New ProjectSetting()
         Assert.False(setting.IsPfeInstalled(12))
-        Directory.CreateDirectory(Path.Combine(Programs, "ひらいだしくん12 Pro"))
+        Directory.CreateDirectory(Path.Combine(Programs, Folder(12) & " Pro"))
         Assert.True(setting.IsPfeInstalled(12))
-        Assert.Equal("ひらいだしくん12 Pro", setting.IsInstalledApplication("ひらいだしくん12"))
+        Assert.Equal(Folder(12) & " Pro", setting.IsInstalledApplication(Folder(12)))
         Assert.False(setting.IsPfeInstalled(11))
         Assert.False(setting.IsPfeInstalled(0))
         Directory.Delete(Programs, True)

@@ -4,7 +4,10 @@
 ''' </summary>
 Public Module Ui
 
-    Public ReadOnly DataRoot As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData), "Evdera")
+    ''' <summary>The folder of the list and the settings, as ProjectIO names it.</summary>
+    Public ReadOnly DataRoot As String = Path.GetDirectoryName(SharedField(GetType(ProjectIO), "PathNameProject2").Replace("\", "/"))
+    ''' <summary>The key below HKEY_CURRENT_USER under which the windows remember their paths: FormExport's parent.</summary>
+    Private ReadOnly RegistryRoot As String = Path.GetDirectoryName(SharedField(GetType(FormExport), "RegistryKeyExport").Replace("\", "/")).Substring("HKEY_CURRENT_USER/".Length).Replace("/", "\")
     ''' <summary>The installed-programs folder that run.sh fills with the stand-in programs.</summary>
     Public ReadOnly InstalledPrograms As String = Environment.GetEnvironmentVariable("PRJMNG_PROGRAMS")
     Public ReadOnly PfeDataDir As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), "PfeData")
@@ -14,11 +17,15 @@ Public Module Ui
     ''' starts as a new user.
     ''' </summary>
     Public Sub Fresh()
-        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree("Software\Evdera", False)
+        Microsoft.Win32.Registry.CurrentUser.DeleteSubKeyTree(RegistryRoot, False)
         For Each folder As String In {DataRoot, PfeDataDir}
             If Directory.Exists(folder) Then Directory.Delete(folder, True)
         Next
     End Sub
+
+    Private Function SharedField(ByVal type As Type, ByVal name As String) As String
+        Return CStr(type.GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing))
+    End Function
 
     Public Function Find(Of T As Control)(ByVal parent As Control, ByVal name As String) As T
         Return CType(parent.Controls.Find(name, True).Single(), T)
