@@ -51,6 +51,8 @@ Public Class FormCopy
         MyProject.ProjectName = TextData12.Text
 
         Dim CopyDir As String = MyProjectSetting.PfeDataDir + "\" + MyProject.ProjectName
+        ' Each target base name in the copy folder, with the source base name copied to it.
+        Dim CopiedFrom As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Dim DstPathFileName As String
         Dim SrcPathFileName As String
         For Each MySaizu As Floor In MyProject.FloorList
@@ -61,10 +63,12 @@ Public Class FormCopy
             ' example, D:\a\F1.PXA gives D:\a\F1 as the source and CopyDir\F1 as the target.
             SrcPathFileName = IO.Path.GetDirectoryName(MySaizu.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
             DstPathFileName = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
+            ' Every file goes into the one copy folder. Floors sharing one file keep sharing its
+            ' copy; a base name already taken by another folder's file gives way to the floor name.
+            If CopiedFrom.ContainsKey(DstPathFileName) AndAlso CopiedFrom(DstPathFileName) <> SrcPathFileName Then DstPathFileName = CopyDir + "\" + MySaizu.DataName
+            CopiedFrom(DstPathFileName) = SrcPathFileName
 
             If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXA") Then
-                ' Every file goes into the one copy folder, so equal base names from different
-                ' folders share a target. True lets the later copy replace the earlier one.
                 My.Computer.FileSystem.CopyFile(SrcPathFileName + ".PXA", DstPathFileName + ".PXA", True)
             End If
             If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXAB") Then
@@ -89,6 +93,8 @@ Public Class FormCopy
             End If
             SrcPathFileNameCrude = IO.Path.GetDirectoryName(MyCrude.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MyCrude.PathValue)
             DstPathFileNameCrude = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MyCrude.PathValue)
+            If CopiedFrom.ContainsKey(DstPathFileNameCrude) AndAlso CopiedFrom(DstPathFileNameCrude) <> SrcPathFileNameCrude Then DstPathFileNameCrude = CopyDir + "\" + MyCrude.DataName
+            CopiedFrom(DstPathFileNameCrude) = SrcPathFileNameCrude
             If My.Computer.FileSystem.FileExists(SrcPathFileNameCrude + ".PXA") Then
                 My.Computer.FileSystem.CopyFile(SrcPathFileNameCrude + ".PXA", DstPathFileNameCrude + ".PXA", True)
             End If
@@ -111,14 +117,19 @@ Public Class FormCopy
             LabelMessage.Text = "プロジェクト名が指定されていません。"
             isError = True
         End If
+        ' The name is the name of the project's data folder.
+        If TextData12.Text.IndexOfAny(IO.Path.GetInvalidFileNameChars()) >= 0 Then
+            LabelMessage.Text = "プロジェクト名に使用できない文字が含まれています。"
+            isError = True
+        End If
         If TextData12.Text = MyProjectName Then
             LabelMessage.Text = "同じプロジェクト名は指定出来ません。"
             isError = True
         End If
         For Each newProject As Project In MyProjectCollection
-            ' The check is case sensitive, so a name differing only in case passes. An earlier
+            ' Folder names ignore case, so a name differing only in case is taken too. An earlier
             ' message is not overwritten.
-            If Not TextData12.Text.Equals(MyProjectName) AndAlso TextData12.Text.Equals(newProject.ProjectName) Then
+            If Not TextData12.Text.Equals(MyProjectName) AndAlso TextData12.Text.Equals(newProject.ProjectName, StringComparison.OrdinalIgnoreCase) Then
                 If isError = False Then
                     LabelMessage.Text = "指定されたプロジェクト名は、既に登録されています。"
                 End If

@@ -241,11 +241,11 @@ Public Class FormWizard
                 LabelData31.Text = TextData11.Text
                 LabelData41.Text = TextData11.Text
             Case TabIndexType.Step2
-                ' DgvFloor is rebuilt before DgvHeight. Both follow the same counts, so their rows
-                ' line up.
+                ' DgvHeight is rebuilt before DgvFloor, as in LoadProject: a DgvFloor 同下 change
+                ' writes the same row of DgvHeight, so that grid must already hold the new rows.
+                SetGridView(DgvHeight)
                 SetGridView(DgvFloor)
                 SetGridView(DgvCrude)
-                SetGridView(DgvHeight)
             Case TabIndexType.Step3
             Case TabIndexType.Step4
         End Select
@@ -415,9 +415,9 @@ Public Class FormWizard
                     dgv(ColumnIndexType.参照, e.RowIndex).ReadOnly = False
                     dgv(ColumnIndexType.削除, e.RowIndex).ReadOnly = False
                 End If
-                ' Copies the 同下 state into the same row of DgvHeight. This relies on both grids
-                ' holding the same floors in the same row order.
-                DgvHeight(e.ColumnIndex, e.RowIndex).Value = dgv(e.ColumnIndex, e.RowIndex).Value
+                ' Copies a floor's 同下 state into the same row of DgvHeight. This relies on both
+                ' grids holding the same floors in the same row order; crude rows have no height.
+                If dgv Is DgvFloor Then DgvHeight(e.ColumnIndex, e.RowIndex).Value = dgv(e.ColumnIndex, e.RowIndex).Value
             Case ColumnIndexType.パス
                 ' As with heights, a new path climbs through every consecutive floor above that
                 ' has 同下 ticked.
@@ -1078,7 +1078,8 @@ Public Class FormWizard
         If isBottom Then
             dgv(1, iRow).ReadOnly = True
             ' Written only when it changes: Mono raises CellValueChanged for an unchanged value
-            ' too, and that would write a DgvHeight row that does not exist yet.
+            ' too, and a row such as 1F is set while rows above it are still to be added, so the
+            ' write would reach another row of DgvHeight.
             If CBool(dgv(1, iRow).Value) Then dgv(1, iRow).Value = False
         Else
             dgv(1, iRow).ReadOnly = False
@@ -1184,11 +1185,16 @@ Public Class FormWizard
             LabelMessage.Text = "プロジェクト名が指定されていません。"
             blnErr = True
         End If
+        ' The name is the name of the project's data folder.
+        If TextData11.Text.IndexOfAny(IO.Path.GetInvalidFileNameChars()) >= 0 Then
+            LabelMessage.Text = "プロジェクト名に使用できない文字が含まれています。"
+            blnErr = True
+        End If
         For Each prj As Project In MyProjectCollection
             ' Keeping the name this project was opened with is not a duplicate, because the loaded
-            ' collection includes this project. The comparison is exact and case-sensitive.
-            If Not TextData11.Text.Equals(MyProjectName) Then
-                If TextData11.Text.Equals(prj.ProjectName) Then
+            ' collection includes this project. Folder names ignore case, and so does the check.
+            If Not TextData11.Text.Equals(MyProjectName, StringComparison.OrdinalIgnoreCase) Then
+                If TextData11.Text.Equals(prj.ProjectName, StringComparison.OrdinalIgnoreCase) Then
                     If Not blnErr Then
                         LabelMessage.Text = "指定されたプロジェクト名は、既に登録されています。"
                     End If
@@ -1249,7 +1255,9 @@ Public Class FormWizard
         dlg.RestoreDirectory = True
         dlg.CheckFileExists = True
         dlg.CheckPathExists = True
-        If dlg.ShowDialog() = DialogResult.OK Then
+        Dim result As DialogResult = dlg.ShowDialog()
+        dlg.Dispose()
+        If result = DialogResult.OK Then
             ' Only an accepted file is saved to the registry value "Path". Cancel returns "",
             ' which callers treat as no change.
             Registry.SetValue(RegistryKeyPxaFile, "Path", dlg.FileName)

@@ -9,6 +9,8 @@ Public Class CopyTests
         Dim a As Project = NewProject("A")
         a.FloorList(0).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "A", "1F.PXA"))
         a.CrudeList(0).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "A", "雑工事.PXA"))
+        ' A file of another folder with the same base name is copied under the floor's name.
+        a.FloorList(1).PathValue = WriteDataFile(Path.Combine(PfeDataDir, "other", "1F.PXA"), &HA0)
         ProjectIO.SaveProject(New ProjectCollection From {a})
         Dim form As FormPorjectList = ShowList()
         WithDialogs(Sub() Click(form, "BtnCopy"),
@@ -29,6 +31,9 @@ Public Class CopyTests
         Next
         Assert.Equal(Path.Combine(PfeDataDir, "B", "1F.PXA"), copied.FloorList(0).PathValue.Replace("\", "/"))
         Assert.Equal(Path.Combine(PfeDataDir, "A", "1F.PXA"), ProjectIO.LoadProject()(0).FloorList(0).PathValue)
+        Assert.Equal(Path.Combine(PfeDataDir, "B", "基礎.PXA"), copied.FloorList(1).PathValue.Replace("\", "/"))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(PfeDataDir, "A", "1F.PXA")), File.ReadAllBytes(Path.Combine(PfeDataDir, "B", "1F.PXA")))
+        Assert.Equal(File.ReadAllBytes(Path.Combine(PfeDataDir, "other", "1F.PXA")), File.ReadAllBytes(Path.Combine(PfeDataDir, "B", "基礎.PXA")))
     End Sub
 
     <Fact>
@@ -50,7 +55,14 @@ Public Class CopyTests
                     name.Text = "B"
                     Assert.Equal("指定されたプロジェクト名は、既に登録されています。", message.Text)
                     Assert.False(yes.Enabled)
+                    ' Names are folder names: one that differs only in case is taken, and one
+                    ' with a character that no file name may hold is refused.
                     name.Text = "b"
+                    Assert.Equal("指定されたプロジェクト名は、既に登録されています。", message.Text)
+                    name.Text = "C/D"
+                    Assert.Equal("プロジェクト名に使用できない文字が含まれています。", message.Text)
+                    Assert.False(yes.Enabled)
+                    name.Text = "C"
                     Assert.True(yes.Enabled)
                     Click(copy, "BtnNo")
                 End Sub))

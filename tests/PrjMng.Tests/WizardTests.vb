@@ -61,13 +61,20 @@ Public Class WizardTests
         Fresh()
         Dim a As Project = NewProject("A")
         a.FloorList(0).DataOrder = "F1"
-        ProjectIO.SaveProject(New ProjectCollection From {a, NewProject("B")})
+        Dim b As Project = NewProject("B")
+        b.FloorUp = 2
+        b.InsertFloor(0, "F02", "2F")
+        b.FloorList(0).PathCheck = True
+        ProjectIO.SaveProject(New ProjectCollection From {a, b})
         Dim form As FormPorjectList = ShowList()
         SelectRow(form, "B")
         WithDialogs(Sub() Click(form, "BtnMod"),
             Drive(Of FormWizard)(
                 Sub(wizard)
                     Find(Of TextBox)(wizard, "TextData12").Text = "変更後"
+                    ' 2F takes the height of 1F (同下), shown so on the heights page.
+                    Assert.True(CBool(Cell(wizard, "DgvHeight", 1, 0).Value))
+                    Assert.True(Cell(wizard, "DgvHeight", 2, 0).ReadOnly)
                     Click(wizard, "BtnCancel")
                 End Sub))
         Assert.Equal("元請B", ProjectIO.LoadProject()(1).MotoukeName)
@@ -111,8 +118,11 @@ Public Class WizardTests
                     Find(Of TextBox)(wizard, "TextData11").Text = ""
                     Assert.Equal("プロジェクト名が指定されていません。", message.Text)
                     Assert.False(Find(Of Button)(wizard, "BtnNext").Enabled)
-                    Find(Of TextBox)(wizard, "TextData11").Text = "A"
+                    Find(Of TextBox)(wizard, "TextData11").Text = "a"
                     Assert.Equal("指定されたプロジェクト名は、既に登録されています。", message.Text)
+                    Find(Of TextBox)(wizard, "TextData11").Text = "C/D"
+                    Assert.Equal("プロジェクト名に使用できない文字が含まれています。", message.Text)
+                    Assert.False(Find(Of Button)(wizard, "BtnNext").Enabled)
                     Find(Of TextBox)(wizard, "TextData11").Text = "C"
                     Assert.True(Find(Of Button)(wizard, "BtnNext").Enabled)
                     Click(wizard, "BtnCancel")
@@ -144,6 +154,19 @@ Public Class WizardTests
                     Click(wizard, "BtnNext")
                     Assert.Equal({"1F", "基礎"}, Names(wizard, "DgvFloor"))
                     Assert.Equal("keep.PXA", Cell(wizard, "DgvFloor", 2, 0).Value)
+                    ' With 同下 on B1F, fewer basements make B1F the lowest row while rows are
+                    ' added above it.
+                    Click(wizard, "BtnBack")
+                    Counts(wizard, 0, 1, 2, False, 0)
+                    Click(wizard, "BtnNext")
+                    Cell(wizard, "DgvFloor", 1, 1).Value = True
+                    Click(wizard, "BtnBack")
+                    Counts(wizard, 3, 1, 1, False, 0)
+                    Click(wizard, "BtnNext")
+                    Assert.Equal({"PH3F", "PH2F", "PH1F", "1F", "B1F"}, Names(wizard, "DgvFloor"))
+                    Assert.Equal(Names(wizard, "DgvFloor"), Names(wizard, "DgvHeight"))
+                    Assert.False(CBool(Cell(wizard, "DgvHeight", 1, 4).Value))
+                    Assert.False(Cell(wizard, "DgvHeight", 2, 4).ReadOnly)
                     Click(wizard, "BtnCancel")
                 End Sub))
         Assert.Empty(ListRows(form))
