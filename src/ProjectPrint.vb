@@ -1104,6 +1104,7 @@ Public Class ProjectPrint
 
         Dim csvLineHead As String() ' ヘッダレコード
         Dim shuStartIndex As Integer ' 種類数が可変の場合の開始インデックス
+        Dim csvM3 As Boolean ' この資料に立米列があるか
 
         Dim outputDetail As OutputData
 
@@ -1120,12 +1121,14 @@ Public Class ProjectPrint
         If Not csvParser.EndOfData Then
             csvLineHead = csvParser.ReadFields()
 
-            ' The header sets where the type columns end. With PrintM3 set, shuStartIndex is 14
-            ' minus the header field count, so types run from column 2 to Count-2 and m3 is the
-            ' last column. Example: 10 fields gives 4, types in columns 2..8 and m3 in column 9.
-            ' Without PrintM3 it is 15 minus Count, so every column from 2 to Count-1 is a type.
-            ' PrintM3 covers every file, not only the one that set it.
-            If PrintM3 Then
+            ' The header sets where the type columns end. With an m3 column (found as
+            ' AddNameListFromCsv finds it), shuStartIndex is 14 minus the header field count, so
+            ' types run from column 2 to Count-2 and m3 is the last column. Example: 10 fields
+            ' gives 4, types in columns 2..8 and m3 in column 9. Without it, it is 15 minus Count,
+            ' so every column from 2 to Count-1 is a type. PrintM3 covers every file, so each
+            ' file's own header decides.
+            csvM3 = csvLineHead.Count > ProjectPrint.Csv.ColIndexM3 OrElse csvLineHead(csvLineHead.Count - 1) = "立米"
+            If csvM3 Then
                 ' csvparser.count=1 for M2 total line
                 shuStartIndex = ProjectPrint.Csv.ColIndexM3 - csvLineHead.Count + 1
             Else
@@ -1144,6 +1147,8 @@ Public Class ProjectPrint
 
             '１行読み込む
             csvLine = csvParser.ReadFields()
+            ' The m2 total line holds a single field and is skipped, as in AddNameListFromCsv.
+            If csvLine.Count <= ProjectPrint.Csv.ColIndexArea Then Continue Do
 
             ' 階層データを取得します。
             outputDetail = MyOutputDataList.GetDetail(floorOrder, floorName, csvLine(ProjectPrint.Csv.ColIndexElement))
@@ -1156,7 +1161,7 @@ Public Class ProjectPrint
 
             ' 既に作成してあるリストに1行ずつ加算してゆく
             ' 行の明細列数（列ループ変数）末列まで繰り返す
-            For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(PrintM3, 2, 0)
+            For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(csvM3, 2, 0)
                 ' 種類名前リスト内の種類列数（種類ループ変数）末列まで繰り返す
                 iShu = PrintProject.ShuNameList.IndexOf(csvLineHead(ProjectPrint.Csv.ColIndexDetail + iCol))
 
@@ -1183,7 +1188,7 @@ Public Class ProjectPrint
             Next
 
             ' M3(階層の立米)
-            If PrintM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
+            If csvM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
                 outputDetail.M3Value += CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                 myFloorDetail.M3Value += CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                 myOutputSummary.M3Value += CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
@@ -1203,6 +1208,7 @@ Public Class ProjectPrint
 
         Dim csvLineHead As String() ' ヘッダレコード
         Dim shuStartIndex As Integer ' 種類数が可変の場合の開始インデックス
+        Dim csvM3 As Boolean ' この資料に立米列があるか
 
         Dim iKoku As Integer
 
@@ -1224,7 +1230,8 @@ Public Class ProjectPrint
         If Not csvParser.EndOfData Then
             csvLineHead = csvParser.ReadFields()
 
-            If PrintM3 Then
+            csvM3 = csvLineHead.Count > ProjectPrint.Csv.ColIndexM3 OrElse csvLineHead(csvLineHead.Count - 1) = "立米"
+            If csvM3 Then
                 shuStartIndex = ProjectPrint.Csv.ColIndexM3 - csvLineHead.Count + 1
             Else
                 shuStartIndex = ProjectPrint.Csv.ColIndexM3 - csvLineHead.Count + 2
@@ -1238,6 +1245,8 @@ Public Class ProjectPrint
 
             '１行読み込む
             csvLine = csvParser.ReadFields()
+            ' The m2 total line holds a single field and is skipped, as in AddNameListFromCsv.
+            If csvLine.Count <= ProjectPrint.Csv.ColIndexArea Then Continue Do
 
             ' 工区を検索します。
             iKoku = PrintProject.KouNameList.IndexOf(csvLine(ProjectPrint.Csv.ColIndexArea))
@@ -1256,7 +1265,7 @@ Public Class ProjectPrint
 
                 ' 既に作成してあるリストに1行ずつ加算してゆく
                 ' 行の明細列数（列ループ変数）末列まで繰り返す
-                For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(PrintM3, 2, 0)
+                For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(csvM3, 2, 0)
 
                     ' The main list is indexed by zone here. Every detail column of the row,
                     ' whatever its header, is added into M2Value(iKoku), so a main-list row holds
@@ -1274,7 +1283,7 @@ Public Class ProjectPrint
                 Next
 
                 ' M3(階層の立米)
-                If PrintM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
+                If csvM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
                     outputDetail.M3Value = outputDetail.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                     myFloorDetail.M3Value = myFloorDetail.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                     myOutputSummary.M3Value = myOutputSummary.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
@@ -1290,7 +1299,7 @@ Public Class ProjectPrint
                 Dim myKokuOutputSummary As OutputData = MyOutputKokuList(iKoku).GetDetail(String.Empty, String.Empty, String.Empty)
 
                 ' 行の明細列数（列ループ変数）末列まで繰り返す
-                For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(PrintM3, 2, 0)
+                For iCol = 0 To (ProjectPrint.Csv.ColCountDetail - shuStartIndex) - IIf(csvM3, 2, 0)
                     ' 種類名前リスト内の種類列数（種類ループ変数）末列まで繰り返す
                     iShu = PrintProject.ShuNameList.IndexOf(csvLineHead(ProjectPrint.Csv.ColIndexDetail + iCol))
 
@@ -1310,7 +1319,7 @@ Public Class ProjectPrint
                     End If
                 Next
 
-                If PrintM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
+                If csvM3 And csvLine.Count > ProjectPrint.Csv.ColIndexM3 - shuStartIndex Then
                     outputKokuDetail.M3Value = outputKokuDetail.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                     myKokuFloorDetail.M3Value = myKokuFloorDetail.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
                     myKokuOutputSummary.M3Value = myKokuOutputSummary.M3Value + CDbl(csvLine(ProjectPrint.Csv.ColIndexM3 - shuStartIndex))
@@ -1403,6 +1412,10 @@ Public Class ProjectPrint
         ' 階層の大小で判定し、大小がある場合は大小を返します。
         If iOrder1 <> iOrder2 Then
             Return iOrder1 - iOrder2
+        End If
+        ' Floors of one rank, such as two crude items at 900, are kept apart by name.
+        If data1.FloorName <> data2.FloorName Then
+            Return String.CompareOrdinal(data1.FloorName, data2.FloorName)
         End If
 
         ' ２番目のキーは部位（部位なし（小計・合計）を後に、名称順）

@@ -143,7 +143,8 @@ Public Class PrintTests
     <Fact>
     Public Sub FrameSheetTotalsFloorsAndTheProject()
         Dim p As Project = NewPrintProject()
-        p.FloorList(0).PathValue = Tables("2F", Table("部位|工区|型A|型B", "壁|A工区|1.5|2", "壁|B工区|1|0"))
+        ' The last line of a table is the m2 total alone.
+        p.FloorList(0).PathValue = Tables("2F", Table("部位|工区|型A|型B", "壁|A工区|1.5|2", "壁|B工区|1|0", "4.5"))
         p.FloorList(1).PathValue = Tables("1F", Table("部位|工区|型B|型C", "柱|A工区|3|4"), Table("部位|工区|型A", "壁|A工区|9"))
         p.CrudeList(0).PathValue = Data("none.PXA")
         Dim rows As List(Of OutputData) = Sheet(p, ProjectPrint.PrintModeType.KutaiWaku, False)
@@ -163,16 +164,19 @@ Public Class PrintTests
     Public Sub CubicMetresComeFromTheColumnAfterTheTypes()
         Dim p As Project = NewPrintProject()
         p.FloorList(1).PathValue = Tables("1F", Table("部位|工区|型A|型B|立米", "壁|A工区|1|2|0.5", "柱|A工区|3|4|1.25"))
+        ' A table without 立米 beside them keeps its last type.
+        p.FloorList(0).PathValue = Tables("2F", Table("部位|工区|型A|型B", "梁|A工区|5|6"))
         Dim rows As List(Of OutputData) = Sheet(p, ProjectPrint.PrintModeType.KutaiWaku, True)
         Assert.Equal(1.75D, Row(rows, "", "").M3Value)
         Assert.Equal(0.5D, Row(rows, "1F", "壁").M3Value)
-        Assert.Equal(10D, Row(rows, "", "").M2Total)
+        Assert.Equal({5D, 6D}, Row(rows, "2F", "梁").M2Value.Take(2))
+        Assert.Equal(21D, Row(rows, "", "").M2Total)
     End Sub
 
     <Fact>
     Public Sub ZoneSheetTotalsByZoneAndPrintsAPageRunPerZone()
         Dim p As Project = NewPrintProject()
-        p.FloorList(1).PathValue = Tables("1F", Table("部位|工区|型A|型B", "壁|A工区|1|2", "柱|B工区|3|4", "梁|C工区|5|6"))
+        p.FloorList(1).PathValue = Tables("1F", Table("部位|工区|型A|型B", "壁|A工区|1|2", "柱|B工区|3|4", "梁|C工区|5|6", "21"))
         Dim zones As OutputDataCollection() = Nothing
         Dim rows As List(Of OutputData) = Sheet(p, ProjectPrint.PrintModeType.KutaiKoku, False, zones)
         Assert.Equal({3D, 7D, 11D}, Row(rows, "", "").M2Value.Take(3))
@@ -206,10 +210,16 @@ Public Class PrintTests
             p.FloorList.Last().PathValue = Tables(floor(1), Table("部位|工区|型A", "壁|A工区|1"))
         Next
         p.CrudeList(0).PathValue = Tables("雑工事", Table("部位|工区|型A", "壁|A工区|1"))
+        ' Other crude items share one rank and still keep their rows together.
+        For Each crude As String In {"外構", "仮設"}
+            p.AddCrude(crude)
+            p.CrudeList.Last().PathValue = Tables(crude, Table("部位|工区|型A", "壁|A工区|1", "柱|A工区|1"))
+        Next
         Dim rows As List(Of OutputData) = Sheet(p, ProjectPrint.PrintModeType.KutaiWaku, False)
-        Assert.Equal({"基礎", "土間", "B2F", "B1F", "1F", "2F", "PH1F", "雑工事", ""},
+        Assert.Equal({"基礎", "土間", "B2F", "B1F", "1F", "2F", "PH1F", "雑工事", "仮設", "外構", ""},
                      rows.Where(Function(r) r.ElementName = "").Select(Function(r) r.FloorName))
-        Assert.Equal(8D, Row(rows, "", "").M2Total)
+        Assert.Equal({"仮設", "仮設", "仮設", "外構", "外構", "外構", ""}, rows.Skip(rows.Count - 7).Select(Function(r) r.FloorName))
+        Assert.Equal(12D, Row(rows, "", "").M2Total)
     End Sub
 
 End Class
