@@ -630,13 +630,13 @@ Public Class FormDetail
             If workData = "雑工事" Then
                 psi.Arguments = String.Format("/m /l:0 /h:{0} /n:{1} {2}", "0", DoubleQuotation & MyProject.ProjectName & dataName & DoubleQuotation, DoubleQuotation & pathName & DoubleQuotation)
             End If
-            Dim resIndex = DgvFloor.FirstDisplayedScrollingRowIndex
+            Dim resIndex = DgvCrude.FirstDisplayedScrollingRowIndex
             Dim p As Process = System.Diagnostics.Process.Start(psi)
             p.WaitForExit()
             'データグリッドビューの階表示情報を復元しながら再描画
             LoadProject()
-            DgvFloor.FirstDisplayedScrollingRowIndex = resIndex
-            DgvFloor.CurrentCell = DgvFloor(e.ColumnIndex, e.RowIndex)         'フォーカス再設定
+            DgvCrude.FirstDisplayedScrollingRowIndex = resIndex
+            DgvCrude.CurrentCell = DgvCrude(e.ColumnIndex, e.RowIndex)         'フォーカス再設定
         Catch ex As Exception
             Throw
         End Try

@@ -104,6 +104,8 @@ Public Class LaunchTests
                 ' Another crude row starts the program without arguments: its file stays unwritten.
                 DoubleClick(crudes, 0, 1)
                 Assert.Equal("その他.PXA", crudes(1, 1).Value)
+                ' The reloaded grid keeps the clicked row.
+                Assert.Equal(1, crudes.CurrentCell.RowIndex)
                 Click(detail, "BtnClose")
             End Sub,
             Starting(DialogResult.OK),
