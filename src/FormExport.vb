@@ -190,13 +190,13 @@ Public Class FormExport
     ' エクスポート先変更
     '------------------------------------------------------------
     Private Sub TextExportPath_TextChanged(sender As System.Object, e As System.EventArgs) Handles TextExportPath.TextChanged
-        If String.IsNullOrEmpty(Me.TextExportPath.Text) Then
+        ' A path with a character not allowed in paths shows no folder either: on .NET
+        ' Framework, GetDirectoryName throws ArgumentException for it.
+        If String.IsNullOrEmpty(Me.TextExportPath.Text) OrElse Me.TextExportPath.Text.IndexOfAny(System.IO.Path.GetInvalidPathChars()) >= 0 Then
             Me.LabelExportFolder.Text = ""
             Exit Sub
         End If
 
-        ' On .NET Framework, GetDirectoryName throws ArgumentException for a path containing
-        ' invalid characters.
         Me.LabelExportFolder.Text = System.IO.Path.GetDirectoryName(Me.TextExportPath.Text)
     End Sub
 

@@ -61,7 +61,7 @@ Public Class FormPorjectList
 
         MyProjectCollection.Add(project)
         ' A classification is added to the list and the combo box only once.
-        If MyClassfyCollection.IndexOf(project.ClassfyName) < 0 Then
+        If Not String.IsNullOrEmpty(project.ClassfyName) AndAlso MyClassfyCollection.IndexOf(project.ClassfyName) < 0 Then
             MyClassfyCollection.Add(project.ClassfyName)
             ComboBox1.Items.Add(project.ClassfyName)
         End If
@@ -129,7 +129,7 @@ Public Class FormPorjectList
         ' The current row index equals the collection index (see DispProject), so this replaces
         ' the same project that was copied.
         MyProjectCollection(DgvProjectList.CurrentCell.RowIndex) = project
-        If MyClassfyCollection.IndexOf(project.ClassfyName) < 0 Then
+        If Not String.IsNullOrEmpty(project.ClassfyName) AndAlso MyClassfyCollection.IndexOf(project.ClassfyName) < 0 Then
             MyClassfyCollection.Add(project.ClassfyName)
             ComboBox1.Items.Add(project.ClassfyName)
         End If

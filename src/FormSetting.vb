@@ -268,6 +268,8 @@ Public Class FormSetting
             ComboFontNameTitle.Items.Add(myFontFamily.Name)
             ComboFontNameField.Items.Add(myFontFamily.Name)
         Next
+        fonts.Dispose()
+        printDoc.Dispose()
     End Sub
 
     Private Sub LoadSetting()
@@ -513,7 +515,9 @@ Public Class FormSetting
         dlg.CheckFileExists = True                                      ' 存在しないパスを指定されたときの警告メッセージの表示
         dlg.CheckPathExists = True                                      ' 存在しないパスやファイル名の入力時に警告メッセージを表示
 
-        If (dlg.ShowDialog() = DialogResult.OK) Then
+        Dim result As DialogResult = dlg.ShowDialog()
+        dlg.Dispose()
+        If (result = DialogResult.OK) Then
             Return dlg.FileName
         End If
         Return String.Empty
@@ -531,7 +535,9 @@ Public Class FormSetting
         ' 新しいフォルダを作成可能なフォルダダイアログを表示する
         fbd.ShowNewFolderButton = True
         ' OK ボタンがクリックされたとき、選択されたパスを返す
-        If (fbd.ShowDialog(Me) = DialogResult.OK) Then
+        Dim result As DialogResult = fbd.ShowDialog(Me)
+        fbd.Dispose()
+        If (result = DialogResult.OK) Then
             Return fbd.SelectedPath
         End If
         Return String.Empty

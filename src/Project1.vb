@@ -34,16 +34,16 @@ Public Class ProjectIO
             ' is rethrown to the caller.
             If My.Computer.FileSystem.FileExists(PathNameSetting2) Then
                 Dim XmlS As New XmlSerializer(GetType(ProjectSetting))
-                Dim XmlR As New System.IO.StreamReader(PathNameSetting2, New System.Text.UTF8Encoding(False))
-                ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
-                XmlR.Close()
+                Using XmlR As New System.IO.StreamReader(PathNameSetting2, New System.Text.UTF8Encoding(False))
+                    ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
+                End Using
                 Exit Try
             End If
             If My.Computer.FileSystem.FileExists(PathNameSetting) Then
                 Dim XmlS As New XmlSerializer(GetType(ProjectSetting))
-                Dim XmlR As New System.IO.StreamReader(PathNameSetting, New System.Text.UTF8Encoding(False))
-                ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
-                XmlR.Close()
+                Using XmlR As New System.IO.StreamReader(PathNameSetting, New System.Text.UTF8Encoding(False))
+                    ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
+                End Using
             End If
         Catch ex As Exception
             Throw
@@ -61,9 +61,9 @@ Public Class ProjectIO
             Dim XmlS2 As New XmlSerializer(GetType(ProjectSetting))
             ' Settings are always written to the current file name. The older name is only
             ' ever read.
-            Dim XmlW2 As New System.IO.StreamWriter(PathNameSetting2, False, New System.Text.UTF8Encoding(False))
-            XmlS2.Serialize(XmlW2, myProjectSetting)
-            XmlW2.Close()
+            Using XmlW2 As New System.IO.StreamWriter(PathNameSetting2, False, New System.Text.UTF8Encoding(False))
+                XmlS2.Serialize(XmlW2, myProjectSetting)
+            End Using
         Catch ex As Exception
             Throw
         End Try
@@ -132,9 +132,9 @@ Public Class ProjectIO
         Try
             If My.Computer.FileSystem.FileExists(path) Then
                 Dim XmlS2 As New XmlSerializer(GetType(ProjectCollection))
-                Dim XmlR2 As New System.IO.StreamReader(path, New System.Text.UTF8Encoding(False))
-                myProjectCollection = DirectCast(XmlS2.Deserialize(XmlR2), ProjectCollection)
-                XmlR2.Close()
+                Using XmlR2 As New System.IO.StreamReader(path, New System.Text.UTF8Encoding(False))
+                    myProjectCollection = DirectCast(XmlS2.Deserialize(XmlR2), ProjectCollection)
+                End Using
             End If
         Catch ex As Exception
             Throw
@@ -160,9 +160,9 @@ Public Class ProjectIO
             Dim XmlS2 As New XmlSerializer(GetType(ProjectCollection))
             ' The file is overwritten, not appended to. UTF-8 is written without a BOM, to
             ' match the readers.
-            Dim XmlW2 As New System.IO.StreamWriter(path, False, New System.Text.UTF8Encoding(False))
-            XmlS2.Serialize(XmlW2, myProjectCollection)
-            XmlW2.Close()
+            Using XmlW2 As New System.IO.StreamWriter(path, False, New System.Text.UTF8Encoding(False))
+                XmlS2.Serialize(XmlW2, myProjectCollection)
+            End Using
         Catch ex As Exception
             Throw
         End Try
