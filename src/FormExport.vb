@@ -477,7 +477,8 @@ Public Class FormExport
     Private Function SelectExportPath(ByVal defaultPath As String) As String
         Dim ofDialog As New OpenFileDialog()
 
-        If String.IsNullOrEmpty(defaultPath) Then
+        ' As in TextExportPath_TextChanged, a path with characters not allowed in paths presets nothing.
+        If String.IsNullOrEmpty(defaultPath) OrElse defaultPath.IndexOfAny(System.IO.Path.GetInvalidPathChars()) >= 0 Then
             ofDialog.FileName = String.Empty
             ofDialog.InitialDirectory = String.Empty                                '初期表示するディレクトリ
         Else

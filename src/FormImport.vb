@@ -40,7 +40,8 @@ Public Class FormImport
     '------------------------------------------------------------
     Private Sub BtnImportPath_Click(sender As System.Object, e As System.EventArgs) Handles BtnImportPath.Click
         Dim ofDialog As New OpenFileDialog()
-        If Not String.IsNullOrEmpty(Me.TextImportPath.Text) Then
+        ' A path with characters not allowed in paths presets nothing, as in the export.
+        If Not String.IsNullOrEmpty(Me.TextImportPath.Text) AndAlso Me.TextImportPath.Text.IndexOfAny(System.IO.Path.GetInvalidPathChars()) < 0 Then
             ofDialog.FileName = System.IO.Path.GetFileName(Me.TextImportPath.Text)
             ofDialog.InitialDirectory = System.IO.Path.GetDirectoryName(Me.TextImportPath.Text)
         End If
