@@ -1,5 +1,4 @@
 Imports System.Drawing
-Imports Winapi = System.Windows.Forms
 
 Imports System.IO
 
@@ -151,7 +150,7 @@ Public Class ProjectPrint
     Private MyOutputKokuLine(ProjectPrint.Prn.Koku.ColCountDetail - 1) As Integer ' 印刷データ行番号
     Private MyOutputKokuList(ProjectPrint.Prn.Koku.ColCountDetail - 1) As OutputDataCollection ' 印刷データリスト
 
-    Private StringFormat As String
+    Private NumberFormat As String
 
     ''' <summary>
     ''' This is kept across pages and zones. Row 0 of each page always redraws the floor name, so a
@@ -214,9 +213,9 @@ Public Class ProjectPrint
             Case ProjectPrint.PrintModeType.KutaiWaku, ProjectPrint.PrintModeType.KutaiKoku
                 ' Format sections are positive;negative;zero. The zero section "#" yields an empty
                 ' string.
-                StringFormat = "#,0.000;#,0.000;#"
+                NumberFormat = "#,0.000;#,0.000;#"
             Case ProjectPrint.PrintModeType.SekisanWaku, ProjectPrint.PrintModeType.SekisanKoku
-                StringFormat = "#,0.00;#,0.00;#"
+                NumberFormat = "#,0.00;#,0.00;#"
         End Select
 
         Dim setting As ProjectSetting = ProjectIO.LoadSetting()
@@ -386,7 +385,7 @@ Public Class ProjectPrint
     Public Sub PrintPage(sender As Object, e As Printing.PrintPageEventArgs)
         ' This decides only whether DrawPrintableArea draws the pink printable-area outline or
         ' shifts the margins.
-        Dim isPrintPreview As Boolean = DirectCast(sender, Printing.PrintDocument).PrintController.GetType().Equals(GetType(Winapi.PrintControllerWithStatusDialog))
+        Dim isPrintPreview As Boolean = DirectCast(sender, Printing.PrintDocument).PrintController.GetType().Equals(GetType(PrintControllerWithStatusDialog))
 
         Dim printHeaderList As List(Of String)
 
@@ -642,15 +641,15 @@ Public Class ProjectPrint
             End If
             ' The zero section of the format is "#", so a zero cell prints blank. Example: 1234.5
             ' prints "1,234.500" in 躯体 mode and "1,234.50" in 積算 mode.
-            DrawFieldText(g, ProjectPrint.Prn.ColIndexDetail + iCol, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & StringFormat & "}", output.M2Value(iCol)))
+            DrawFieldText(g, ProjectPrint.Prn.ColIndexDetail + iCol, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & NumberFormat & "}", output.M2Value(iCol)))
         Next
 
         ' 合計を描画します。
-        DrawFieldText(g, ProjectPrint.Prn.ColIndexTotal, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & StringFormat & "}", output.M2Total))
+        DrawFieldText(g, ProjectPrint.Prn.ColIndexTotal, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & NumberFormat & "}", output.M2Total))
 
         ' m3を描画します。
         If PrintM3 = True Then
-            DrawFieldText(g, ProjectPrint.Prn.ColIndexM3, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & StringFormat & "}", output.M3Value))
+            DrawFieldText(g, ProjectPrint.Prn.ColIndexM3, ProjectPrint.Prn.RowIndexDetail + rowIndex, StringFormatFar, String.Format("{0:" & NumberFormat & "}", output.M3Value))
         End If
 
         ' 部位有り無しに応じて境界線を描画します。
