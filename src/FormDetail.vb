@@ -273,21 +273,21 @@ Public Class FormDetail
 
         'ツールバーアイテムの追加
         '【プレビューウィンドウのツールバーとボタンをカスタマイズする】
-        Dim OrefToolStrip As ToolStrip = PreviewDialog.Controls(1)
-        OrefToolStrip.TabStop = True
-        OrefToolStrip.RenderMode = ToolStripRenderMode.Professional
-        OrefToolStrip.Height = 64
-        OrefToolStrip.ImageScalingSize = New System.Drawing.Size(32, 32)
+        Dim PreviewToolStrip As ToolStrip = PreviewDialog.Controls(1)
+        PreviewToolStrip.TabStop = True
+        PreviewToolStrip.RenderMode = ToolStripRenderMode.Professional
+        PreviewToolStrip.Height = 64
+        PreviewToolStrip.ImageScalingSize = New System.Drawing.Size(32, 32)
         ' The built-in items are hidden and disabled rather than removed, because the handlers
         ' below reach them by index.
-        For Each Itm In OrefToolStrip.Items                        'すべてのツールストリップアイテム
+        For Each Itm In PreviewToolStrip.Items                        'すべてのツールストリップアイテム
             Itm.Visible = False
             Itm.Enabled = False
         Next
         ToolButtonPrint = GetToolStripButton("印刷", "PrjMng.Print.ico")
-        OrefToolStrip.Items.Add(ToolButtonPrint)                '印刷
-        OrefToolStrip.Items.Add(New ToolStripControlHost(PanelPage))    'ページ指定パネル
-        OrefToolStrip.Items.Add(New ToolStripSeparator)
+        PreviewToolStrip.Items.Add(ToolButtonPrint)                '印刷
+        PreviewToolStrip.Items.Add(New ToolStripControlHost(PanelPage))    'ページ指定パネル
+        PreviewToolStrip.Items.Add(New ToolStripSeparator)
         ToolButton1Page = GetToolStripButton("１ページ", "PrjMng.Page1.ico")
         ToolButton2Page = GetToolStripButton("２ページ", "PrjMng.Page2.ico")
         ToolButtonZoomO = GetToolStripButton("縮小", "PrjMng.ZoomOut.ico")
@@ -296,25 +296,25 @@ Public Class FormDetail
         ' generation ends.
         ToolButtonZoomO.Enabled = False
         ToolButtonZoomI.Enabled = False
-        OrefToolStrip.Items.Add(ToolButton1Page)                '1ページボタン
-        OrefToolStrip.Items.Add(ToolButton2Page)                '2ページボタン
-        OrefToolStrip.Items.Add(ToolButtonZoomO)                '縮小ボタン
-        OrefToolStrip.Items.Add(ToolButtonZoomI)                '拡大ボタン
-        OrefToolStrip.Items.Add(New ToolStripSeparator)
+        PreviewToolStrip.Items.Add(ToolButton1Page)                '1ページボタン
+        PreviewToolStrip.Items.Add(ToolButton2Page)                '2ページボタン
+        PreviewToolStrip.Items.Add(ToolButtonZoomO)                '縮小ボタン
+        PreviewToolStrip.Items.Add(ToolButtonZoomI)                '拡大ボタン
+        PreviewToolStrip.Items.Add(New ToolStripSeparator)
         ToolButtonPrev = GetToolStripButton("前ページ", "PrjMng.PagePrev.ico")
         ToolButtonNext = GetToolStripButton("次ページ", "PrjMng.PageNext.ico")
         ToolButtonPrev.Enabled = False
         ToolButtonNext.Enabled = False
-        OrefToolStrip.Items.Add(ToolButtonPrev)                 '前頁
-        OrefToolStrip.Items.Add(ToolButtonNext)                 '次頁
-        OrefToolStrip.Items.Add(New ToolStripSeparator)
+        PreviewToolStrip.Items.Add(ToolButtonPrev)                 '前頁
+        PreviewToolStrip.Items.Add(ToolButtonNext)                 '次頁
+        PreviewToolStrip.Items.Add(New ToolStripSeparator)
 
         ToolButtonClose = GetToolStripButton("閉じる", "PrjMng.Close.ico")
-        OrefToolStrip.Items.Add(ToolButtonClose)                 '閉じる
-        OrefToolStrip.Items.Add(New ToolStripSeparator)
+        PreviewToolStrip.Items.Add(ToolButtonClose)                 '閉じる
+        PreviewToolStrip.Items.Add(New ToolStripSeparator)
 
         ToolLabelPage = GetToolStripLabel("")
-        OrefToolStrip.Items.Add(ToolLabelPage)                   'ページテキスト
+        PreviewToolStrip.Items.Add(ToolLabelPage)                   'ページテキスト
 
         TextPageF.TextPadding = New Padding(3, 3, 3, 3)    '文字の余白
         TextPageT.TextPadding = New Padding(3, 3, 3, 3)
@@ -402,21 +402,21 @@ Public Class FormDetail
     Private Sub DgvFloor_Enter(sender As Object, e As EventArgs) Handles _
                                        DgvCrude.Enter,
                                        DgvFloor.Enter
-        Dim lastFloor As DataGridView = CType(sender, DataGridView)
+        Dim dgv As DataGridView = CType(sender, DataGridView)
         ' When Shift is held, as with Shift+Tab, the last row is selected; otherwise the first row
         ' is selected.
         If (Control.ModifierKeys And Keys.Shift) <> Keys.Shift Then
-            lastFloor.Rows.Item(0).Selected = True
+            dgv.Rows.Item(0).Selected = True
         Else
-            lastFloor.Rows.Item(lastFloor.RowCount - 1).Selected = True
+            dgv.Rows.Item(dgv.RowCount - 1).Selected = True
         End If
     End Sub
 
     Private Sub DgvFloor_Leave(sender As Object, e As EventArgs) Handles _
                                        DgvCrude.Leave,
                                        DgvFloor.Leave
-        Dim lastFloor As DataGridView = CType(sender, DataGridView)
-        lastFloor.ClearSelection()
+        Dim dgv As DataGridView = CType(sender, DataGridView)
+        dgv.ClearSelection()
     End Sub
 
     Private Sub DgvFloor_CellPainting(sender As Object,
@@ -769,15 +769,15 @@ Public Class FormDetail
         ' window.
         PreviewDialog.PrintPreviewControl.AutoZoom = True
         Dim target As ToolStripItem
-        Dim tsBtnZoomO As ToolStripButton
+        Dim tsBtn1Page As ToolStripButton
         Dim tsCHNumPage As ToolStripControlHost
         Dim numPage As NumericUpDown
         target = sender
-        tsBtnZoomO = CType(target.GetCurrentParent.Items(3), ToolStripButton)
-        tsBtnZoomO.GetType().InvokeMember("OnClick",
+        tsBtn1Page = CType(target.GetCurrentParent.Items(3), ToolStripButton)
+        tsBtn1Page.GetType().InvokeMember("OnClick",
                                           Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance,
                                           Nothing,
-                                          tsBtnZoomO,
+                                          tsBtn1Page,
                                           New Object() {EventArgs.Empty})
         SetButtonEnabled()
         'ページテキストボックスを変更する
@@ -793,15 +793,15 @@ Public Class FormDetail
         PreviewDialog.PrintPreviewControl.Zoom = 1.0
         PreviewDialog.PrintPreviewControl.AutoZoom = True
         Dim target As ToolStripItem
-        Dim tsBtnOut As ToolStripButton
+        Dim tsBtn2Page As ToolStripButton
         Dim tsCHNumPage As ToolStripControlHost
         Dim numPage As NumericUpDown
         target = sender
-        tsBtnOut = CType(target.GetCurrentParent.Items(4), ToolStripButton)
-        tsBtnOut.GetType().InvokeMember("OnClick",
+        tsBtn2Page = CType(target.GetCurrentParent.Items(4), ToolStripButton)
+        tsBtn2Page.GetType().InvokeMember("OnClick",
                                           Reflection.BindingFlags.InvokeMethod Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance,
                                           Nothing,
-                                          tsBtnOut,
+                                          tsBtn2Page,
                                           New Object() {EventArgs.Empty})
         SetButtonEnabled()
         'ページテキストボックスを変更する
@@ -833,7 +833,7 @@ Public Class FormDetail
         End If
         SetButtonEnabled()
     End Sub
-    Public Sub ToolButtonRrev_Click(sender As Object, e As EventArgs) Handles ToolButtonPrev.Click
+    Public Sub ToolButtonPrev_Click(sender As Object, e As EventArgs) Handles ToolButtonPrev.Click
         '前頁表示
         PanelPage.Focus()
         Dim target As ToolStripItem
@@ -895,8 +895,8 @@ Public Class FormDetail
         Dim numPage As NumericUpDown
         ' Controls(1) of the preview dialog is treated as its tool strip, and Items(10) as the
         ' page-number host.
-        Dim OrefToolStrip As ToolStrip = PreviewDialog.Controls(1)
-        tsCHNumPage = CType(OrefToolStrip.Items(10), ToolStripControlHost)
+        Dim PreviewToolStrip As ToolStrip = PreviewDialog.Controls(1)
+        tsCHNumPage = CType(PreviewToolStrip.Items(10), ToolStripControlHost)
         numPage = CType(tsCHNumPage.Control, NumericUpDown)
         ToolButtonPrev.Enabled = (numPage.Value > 1)
         ' In two-page view the last pair already shows the final page. With 5 pages, Next stays
