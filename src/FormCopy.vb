@@ -16,7 +16,7 @@ Public Class FormCopy
     Private MyProjectName As String
     Private MyProjectSetting As ProjectSetting
 
-    Private Sub MessageDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FormCopy_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         SetWindowLocation(Me)
         ClearControlsContents(Me.Controls)
 
@@ -29,7 +29,7 @@ Public Class FormCopy
         Me.ActiveControl = BtnNo
     End Sub
 
-    Private Sub MessageDialog_Shown(sender As Object, e As EventArgs) Handles Me.Shown
+    Private Sub FormCopy_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         IsShown = True
     End Sub
 
@@ -55,17 +55,17 @@ Public Class FormCopy
         Dim CopiedFrom As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
         Dim DstPathFileName As String
         Dim SrcPathFileName As String
-        For Each MySaizu As Floor In MyProject.FloorList
-            If String.IsNullOrEmpty(MySaizu.PathValue) Then
+        For Each MyFloor As Floor In MyProject.FloorList
+            If String.IsNullOrEmpty(MyFloor.PathValue) Then
                 Continue For
             End If
             ' Only the base name is kept, so the four sibling files are found by extension. For
             ' example, D:\a\F1.PXA gives D:\a\F1 as the source and CopyDir\F1 as the target.
-            SrcPathFileName = IO.Path.GetDirectoryName(MySaizu.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
-            DstPathFileName = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MySaizu.PathValue)
+            SrcPathFileName = IO.Path.GetDirectoryName(MyFloor.PathValue) + "\" + IO.Path.GetFileNameWithoutExtension(MyFloor.PathValue)
+            DstPathFileName = CopyDir + "\" + IO.Path.GetFileNameWithoutExtension(MyFloor.PathValue)
             ' Every file goes into the one copy folder. Floors sharing one file keep sharing its
             ' copy; a base name already taken by another folder's file gives way to the floor name.
-            If CopiedFrom.ContainsKey(DstPathFileName) AndAlso CopiedFrom(DstPathFileName) <> SrcPathFileName Then DstPathFileName = CopyDir + "\" + MySaizu.DataName
+            If CopiedFrom.ContainsKey(DstPathFileName) AndAlso CopiedFrom(DstPathFileName) <> SrcPathFileName Then DstPathFileName = CopyDir + "\" + MyFloor.DataName
             CopiedFrom(DstPathFileName) = SrcPathFileName
 
             If My.Computer.FileSystem.FileExists(SrcPathFileName + ".PXA") Then
@@ -82,7 +82,7 @@ Public Class FormCopy
             End If
             ' The path is set to the .PXA name in the copy folder every time, whatever extension
             ' it had before and whether or not any file was copied.
-            MySaizu.PathValue = DstPathFileName + ".PXA"
+            MyFloor.PathValue = DstPathFileName + ".PXA"
         Next
 
         Dim SrcPathFileNameCrude As String
@@ -126,10 +126,10 @@ Public Class FormCopy
             LabelMessage.Text = "同じプロジェクト名は指定出来ません。"
             isError = True
         End If
-        For Each newProject As Project In MyProjectCollection
+        For Each prj As Project In MyProjectCollection
             ' Folder names ignore case, so a name differing only in case is taken too. An earlier
             ' message is not overwritten.
-            If Not TextData12.Text.Equals(MyProjectName) AndAlso TextData12.Text.Equals(newProject.ProjectName, StringComparison.OrdinalIgnoreCase) Then
+            If Not TextData12.Text.Equals(MyProjectName) AndAlso TextData12.Text.Equals(prj.ProjectName, StringComparison.OrdinalIgnoreCase) Then
                 If isError = False Then
                     LabelMessage.Text = "指定されたプロジェクト名は、既に登録されています。"
                 End If
@@ -146,7 +146,7 @@ Public Class FormCopy
         Return isError
     End Function
 
-    Private Sub TextData1_TextChanged(sender As Object, e As EventArgs) Handles TextData12.TextChanged
+    Private Sub TextData12_TextChanged(sender As Object, e As EventArgs) Handles TextData12.TextChanged
         IsErrorStep1()
     End Sub
 

@@ -99,19 +99,19 @@ Public Class FormPorjectList
         Dim project As Project = MyProjectCollection(rowIndex).DeepCopy
 
         '雑工事が混ざる場合があるため各階線を書き換える
-        For folderIndex = 0 To project.FloorList.Count - 1
+        For floorIndex = 0 To project.FloorList.Count - 1
             ' Removing the digits leaves the letter prefix, for example "F1" becomes "F". Only F
             ' and B entries are renumbered, and others such as "G1" stay as they are.
-            Dim alphabet As String = Regex.Replace(project.FloorList(folderIndex).DataOrder, "[0-9]", "")
+            Dim alphabet As String = Regex.Replace(project.FloorList(floorIndex).DataOrder, "[0-9]", "")
             Select Case alphabet
                 Case "F"
                     ' Integer.Parse throws when no digits follow the letter.
-                    Dim idx As Integer = Integer.Parse(Mid(project.FloorList(folderIndex).DataOrder, 2))
+                    Dim idx As Integer = Integer.Parse(Mid(project.FloorList(floorIndex).DataOrder, 2))
                     ' The letters in the format are literals, so 1 gives "F01" and 12 gives "F12".
-                    project.FloorList(folderIndex).DataOrder = idx.ToString("F0#")
+                    project.FloorList(floorIndex).DataOrder = idx.ToString("F0#")
                 Case "B"
-                    Dim idx As Integer = Integer.Parse(Mid(project.FloorList(folderIndex).DataOrder, 2))
-                    project.FloorList(folderIndex).DataOrder = idx.ToString("B0#")
+                    Dim idx As Integer = Integer.Parse(Mid(project.FloorList(floorIndex).DataOrder, 2))
+                    project.FloorList(floorIndex).DataOrder = idx.ToString("B0#")
             End Select
         Next
 
@@ -159,12 +159,12 @@ Public Class FormPorjectList
         'プロジェクトに登録されている階ファイルを削除し
         'かつ参照しているプロジェクトのパスもクリア
 
-        Dim folder As Floor
+        Dim floor As Floor
         ' The files are removed while the project still holds their paths. Only after that is the
         ' project taken out of the collection.
-        For Each folder In MyProjectCollection(rowIndex).FloorList
+        For Each floor In MyProjectCollection(rowIndex).FloorList
             'ファイルを削除
-            RemoveProjectFile(folder.PathCheck, folder.PathValue)
+            RemoveProjectFile(floor.PathCheck, floor.PathValue)
         Next
         Dim crude As Crude
         For Each crude In MyProjectCollection(rowIndex).CrudeList
@@ -269,12 +269,12 @@ Public Class FormPorjectList
 
         Dim rowIndex As Integer = CInt(DgvProjectList(ColumnIndexType.IndexNo, DgvProjectList.CurrentRow.Index).Value)
 
-        Dim folder As Floor
+        Dim floor As Floor
         Dim pathValue As String
         ' The preview is the .jpg next to the first floor file that has one. If none exists, the
         ' initial image is shown.
-        For Each folder In MyProjectCollection(rowIndex).FloorList
-            pathValue = folder.PathValue
+        For Each floor In MyProjectCollection(rowIndex).FloorList
+            pathValue = floor.PathValue
             If String.IsNullOrEmpty(pathValue) Then
                 Continue For
             End If
@@ -289,7 +289,7 @@ Public Class FormPorjectList
 
     End Sub
 
-    Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DgvProjectList.CellDoubleClick
+    Private Sub DgvProjectList_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DgvProjectList.CellDoubleClick
         ' The header row has RowIndex -1.
         If Not e.RowIndex >= 0 Then
             Exit Sub 'ヘッダ以外の行がダブルクリックされた場合、何もしない

@@ -11,7 +11,7 @@ Public Class FormSetting
     ' ---------------------------------------------------------------------------
     ' 設定画面表示
     ' ---------------------------------------------------------------------------
-    Private Sub PrjList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FormSetting_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' 表示位置
         Call CommonGui.SetWindowLocation(Me)
 

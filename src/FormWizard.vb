@@ -1074,7 +1074,7 @@ Public Class FormWizard
     ''' below.
     ''' </summary>
     Private Sub ModifyFloor(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String, ByVal isBottom As Boolean)
-        Dim iRow As Integer = InsrtFloor(dgv, order, name)
+        Dim iRow As Integer = InsertFloor(dgv, order, name)
         If isBottom Then
             dgv(1, iRow).ReadOnly = True
             ' Written only when it changes: Mono raises CellValueChanged for an unchanged value
@@ -1091,7 +1091,7 @@ Public Class FormWizard
     ''' bottom rows, whose checkbox DgvHeight_CellPainting leaves undrawn.
     ''' </summary>
     Private Sub ModifyHeight(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String, ByVal isBottom As Boolean)
-        Dim iRow As Integer = InsrtFloor(dgv, order, name)
+        Dim iRow As Integer = InsertFloor(dgv, order, name)
         If isBottom Then
             dgv(1, iRow).Tag = True
             dgv(1, iRow).ReadOnly = True
@@ -1110,7 +1110,7 @@ Public Class FormWizard
     ''' and foundation 2 give PH1F, 2F, 1F, B1F, B2F, 土間, 基礎2, 基礎. Keys with any other prefix return
     ''' -1.
     ''' </summary>
-    Private Function InsrtFloor(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String) As Integer
+    Private Function InsertFloor(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String) As Integer
         Dim lstValue As Object() = Nothing
         Select Case dgv.Name
             Case "DgvFloor"
