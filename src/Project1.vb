@@ -27,7 +27,7 @@ Public Class ProjectIO
 
 
     Public Shared Function LoadSetting() As ProjectSetting
-        Dim ProjectSetting1 As New ProjectSetting
+        Dim MyProjectSetting As New ProjectSetting
         Try
             ' The current file wins, and Exit Try skips the older file entirely, so the older
             ' settings are read only when the current file is absent. A read or parse failure
@@ -35,20 +35,20 @@ Public Class ProjectIO
             If My.Computer.FileSystem.FileExists(PathNameSetting2) Then
                 Dim XmlS As New XmlSerializer(GetType(ProjectSetting))
                 Using XmlR As New System.IO.StreamReader(PathNameSetting2, New System.Text.UTF8Encoding(False))
-                    ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
+                    MyProjectSetting = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
                 End Using
                 Exit Try
             End If
             If My.Computer.FileSystem.FileExists(PathNameSetting) Then
                 Dim XmlS As New XmlSerializer(GetType(ProjectSetting))
                 Using XmlR As New System.IO.StreamReader(PathNameSetting, New System.Text.UTF8Encoding(False))
-                    ProjectSetting1 = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
+                    MyProjectSetting = DirectCast(XmlS.Deserialize(XmlR), ProjectSetting)
                 End Using
             End If
         Catch ex As Exception
             Throw
         End Try
-        Return ProjectSetting1
+        Return MyProjectSetting
     End Function
 
 
@@ -58,11 +58,11 @@ Public Class ProjectIO
             If My.Computer.FileSystem.DirectoryExists(FileDir) = False Then
                 My.Computer.FileSystem.CreateDirectory(FileDir)
             End If
-            Dim XmlS2 As New XmlSerializer(GetType(ProjectSetting))
+            Dim XmlS As New XmlSerializer(GetType(ProjectSetting))
             ' Settings are always written to the current file name. The older name is only
             ' ever read.
-            Using XmlW2 As New System.IO.StreamWriter(PathNameSetting2, False, New System.Text.UTF8Encoding(False))
-                XmlS2.Serialize(XmlW2, myProjectSetting)
+            Using XmlW As New System.IO.StreamWriter(PathNameSetting2, False, New System.Text.UTF8Encoding(False))
+                XmlS.Serialize(XmlW, myProjectSetting)
             End Using
         Catch ex As Exception
             Throw
@@ -75,14 +75,12 @@ Public Class ProjectIO
         '　int型には空文字列が読み込めないので、ロードされた時点で０が格納されています。
         '　なので、古いバージョン -> 新しいバージョンへの変換処理は必要ないと思われます。
 
-        Dim myProjectCollection As New ProjectCollection
-        myProjectCollection = ProjectIO.LoadProject(PathNameProject2)
+        Dim myProjectCollection As ProjectCollection = ProjectIO.LoadProject(PathNameProject2)
 
 
         'ロードの失敗 or プロジェクトがゼロのとき
         If myProjectCollection.Count = 0 Then
-            Dim OtherVersionProjectCollection As New ProjectCollection
-            OtherVersionProjectCollection = ProjectIO.LoadProject(PathNameProject)
+            Dim OtherVersionProjectCollection As ProjectCollection = ProjectIO.LoadProject(PathNameProject)
 
             If OtherVersionProjectCollection.Count > 0 Then
                 ' If the user cancels, the old file stays untouched, so this prompt appears
@@ -131,9 +129,9 @@ Public Class ProjectIO
         Dim myProjectCollection As New ProjectCollection
         Try
             If My.Computer.FileSystem.FileExists(path) Then
-                Dim XmlS2 As New XmlSerializer(GetType(ProjectCollection))
-                Using XmlR2 As New System.IO.StreamReader(path, New System.Text.UTF8Encoding(False))
-                    myProjectCollection = DirectCast(XmlS2.Deserialize(XmlR2), ProjectCollection)
+                Dim XmlS As New XmlSerializer(GetType(ProjectCollection))
+                Using XmlR As New System.IO.StreamReader(path, New System.Text.UTF8Encoding(False))
+                    myProjectCollection = DirectCast(XmlS.Deserialize(XmlR), ProjectCollection)
                 End Using
             End If
         Catch ex As Exception
@@ -157,11 +155,11 @@ Public Class ProjectIO
                 End If
             End If
 
-            Dim XmlS2 As New XmlSerializer(GetType(ProjectCollection))
+            Dim XmlS As New XmlSerializer(GetType(ProjectCollection))
             ' The file is overwritten, not appended to. UTF-8 is written without a BOM, to
             ' match the readers.
-            Using XmlW2 As New System.IO.StreamWriter(path, False, New System.Text.UTF8Encoding(False))
-                XmlS2.Serialize(XmlW2, myProjectCollection)
+            Using XmlW As New System.IO.StreamWriter(path, False, New System.Text.UTF8Encoding(False))
+                XmlS.Serialize(XmlW, myProjectCollection)
             End Using
         Catch ex As Exception
             Throw
@@ -173,11 +171,9 @@ Public Class ProjectIO
     ''' result is Version12.
     ''' </summary>
     Public Shared Function CheckPXAVersion(ByVal floorlist As FloorCollection) As Integer
-        Dim DevVer As Integer
         For Each FloorData As Floor In floorlist
             If My.Computer.FileSystem.FileExists(FloorData.PathValue) Then
-                DevVer = _CheckPXAVersion(FloorData.PathValue)
-                Return DevVer
+                Return _CheckPXAVersion(FloorData.PathValue)
             End If
         Next
 
@@ -514,8 +510,7 @@ Public Class Floor
     ''' MemberwiseClone is enough here because every field is a string or a value type.
     ''' </summary>
     Public Function DeepCopy() As Floor
-        Dim other As Floor = CType(MyBase.MemberwiseClone(), Floor)
-        Return other
+        Return CType(MyBase.MemberwiseClone(), Floor)
     End Function
 End Class
 
@@ -555,7 +550,6 @@ Public Class Crude
         Return CType(MyBase.MemberwiseClone(), Crude)
     End Function
     Public Function DeepCopy() As Crude
-        Dim other As Crude = CType(MyBase.MemberwiseClone(), Crude)
-        Return other
+        Return CType(MyBase.MemberwiseClone(), Crude)
     End Function
 End Class
