@@ -92,7 +92,7 @@ Public Class FormWizard
         Me.Text = "プロジェクト情報＜新規作成＞"
     End Sub
 
-    Public Sub New(ByVal myProject As Project, ByVal modfy As Boolean)
+    Public Sub New(ByVal myProject As Project, ByVal modify As Boolean)
         MyProjectData = myProject
         MyProjectName = myProject.ProjectName
         MyClassfyCollection = New ClassfyCollection
@@ -102,7 +102,7 @@ Public Class FormWizard
         Next
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
-        If modfy = True Then
+        If modify = True Then
             Me.Text = "プロジェクト情報"
         Else
             Me.Text = "プロジェクト情報＜新規作成＞"
@@ -305,7 +305,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvFloor.Enter, DgvCrude.Enter
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         ' Mono raises Enter again when the grid's own editing control takes the focus; moving the
         ' current cell then would restart the edit in an endless round.
         If dgv.IsCurrentCellInEditMode Then Return
@@ -322,13 +321,11 @@ Public Class FormWizard
 
     Private Sub DgvFloor_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvFloor.Leave, DgvCrude.Leave
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         dgv.ClearSelection()
     End Sub
 
     Private Sub DgvFloor_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvFloor.CellEnter, DgvCrude.CellEnter
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         ' Editing starts on entry with the text selected, so typing replaces the value.
         If Not dgv.CurrentCell.ReadOnly Then
             dgv.BeginEdit(True)
@@ -337,13 +334,11 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CellLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvFloor.CellLeave, DgvCrude.CellLeave
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
 
     End Sub
 
     Private Sub DgvFloor_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DgvFloor.CellPainting, DgvCrude.CellPainting
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If e.ColumnIndex < 0 Then Return
         If e.RowIndex < 0 Then Return
         ' The focus rectangle is never drawn. A read-only checkbox or button cell draws no
@@ -365,7 +360,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvFloor.CellContentClick, DgvCrude.CellContentClick
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         Select Case e.ColumnIndex
             Case ColumnIndexType.名称
             Case ColumnIndexType.同下
@@ -394,7 +388,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvFloor.CellValueChanged, DgvCrude.CellValueChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If e.RowIndex < 0 Then
             Return
         End If
@@ -432,7 +425,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CellStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellStateChangedEventArgs) Handles DgvFloor.CellStateChanged, DgvCrude.CellStateChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         Select Case e.StateChanged
             Case DataGridViewElementStates.ReadOnly
                 Select Case e.Cell.ColumnIndex
@@ -464,7 +456,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvFloor.CurrentCellChanged, DgvCrude.CurrentCellChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If Not IsNothing(dgv.CurrentCell) AndAlso dgv.CurrentCell.ReadOnly Then
             Dim myDelg As New MyDelegate(AddressOf SetCurrentCell)
             ' The current cell cannot be changed from inside CurrentCellChanged because the grid
@@ -475,7 +466,6 @@ Public Class FormWizard
 
     Private Sub DgvFloor_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvFloor.CurrentCellDirtyStateChanged, DgvCrude.CurrentCellDirtyStateChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         Select Case dgv.CurrentCellAddress.X
             Case ColumnIndexType.名称
             Case ColumnIndexType.同下
@@ -495,7 +485,6 @@ Public Class FormWizard
     ''' </summary>
     Private Sub DgvFloor_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DgvFloor.DataError, DgvCrude.DataError
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
     End Sub
 
 #End Region
@@ -538,7 +527,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvHeight.Enter
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         ' Mono raises Enter again when the grid's own editing control takes the focus; moving the
         ' current cell then would restart the edit in an endless round.
         If dgv.IsCurrentCellInEditMode Then Return
@@ -553,13 +541,11 @@ Public Class FormWizard
 
     Private Sub DgvHeight_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvHeight.Leave
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         dgv.ClearSelection()
     End Sub
 
     Private Sub DgvHeight_CellEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvHeight.CellEnter
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If Not dgv.CurrentCell.ReadOnly Then
             dgv.BeginEdit(True)
         End If
@@ -567,12 +553,10 @@ Public Class FormWizard
 
     Private Sub DgvHeight_CellLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvHeight.CellLeave
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
     End Sub
 
     Private Sub DgvHeight_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles DgvHeight.CellPainting
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If e.ColumnIndex < 0 Then Return
         If e.RowIndex < 0 Then Return
         Dim pp As DataGridViewPaintParts = e.PaintParts And Not DataGridViewPaintParts.Focus
@@ -588,7 +572,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DgvHeight.CellValueChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If e.RowIndex < 0 Then
             Return
         End If
@@ -617,7 +600,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_CellStateChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellStateChangedEventArgs) Handles DgvHeight.CellStateChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         Select Case e.StateChanged
             Case DataGridViewElementStates.ReadOnly
                 Select Case e.Cell.ColumnIndex
@@ -648,7 +630,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvHeight.CurrentCellChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         If Not IsNothing(dgv.CurrentCell) AndAlso dgv.CurrentCell.ReadOnly Then
             Dim myDelg As New MyDelegate(AddressOf SetCurrentCell)
             Me.BeginInvoke(myDelg, New Object() {dgv})
@@ -657,7 +638,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_CurrentCellDirtyStateChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DgvHeight.CurrentCellDirtyStateChanged
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
         Select Case dgv.CurrentCellAddress.X
             Case ColumnIndexType.名称
             Case ColumnIndexType.同下
@@ -668,7 +648,6 @@ Public Class FormWizard
 
     Private Sub DgvHeight_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DgvHeight.DataError
         Dim dgv As DataGridView = CType(sender, DataGridView)
-        Dim MethodName As String = System.Reflection.MethodBase.GetCurrentMethod().Name
     End Sub
 
 #End Region
@@ -837,11 +816,11 @@ Public Class FormWizard
             .Rows.Clear()
             For idx As Integer = 0 To MyProjectData.FloorList.Count - 1
                 .Rows.Add()
-                .Item(4, idx).Value = MyProjectData.FloorList(idx).DataOrder
-                .Item(0, idx).Value = MyProjectData.FloorList(idx).DataName
-                .Item(1, idx).Value = MyProjectData.FloorList(idx).PathCheck
-                .Item(2, idx).Value = MyProjectData.FloorList(idx).HeightValue
-                .Item(3, idx).Value = MyProjectData.FloorList(idx).LevelValue
+                .Item(ColumnIndexType.分類, idx).Value = MyProjectData.FloorList(idx).DataOrder
+                .Item(ColumnIndexType.名称, idx).Value = MyProjectData.FloorList(idx).DataName
+                .Item(ColumnIndexType.同下, idx).Value = MyProjectData.FloorList(idx).PathCheck
+                .Item(ColumnIndexType.階高, idx).Value = MyProjectData.FloorList(idx).HeightValue
+                .Item(ColumnIndexType.基準高, idx).Value = MyProjectData.FloorList(idx).LevelValue
             Next
             CommonGui.JustGridView(DgvHeight, DISPLAY_FLOOR)
         End With
@@ -852,12 +831,12 @@ Public Class FormWizard
             .Rows.Clear()
             For index As Integer = 0 To MyProjectData.FloorList.Count - 1
                 .Rows.Add()
-                .Item(4, index).Value = MyProjectData.FloorList(index).DataOrder
-                .Item(0, index).Value = MyProjectData.FloorList(index).DataName
-                .Item(1, index).Value = MyProjectData.FloorList(index).PathCheck
-                .Item(2, index).Value = MyProjectData.FloorList(index).PathValue
-                .Item(3, index).Value = "参照"
-                .Item(5, index).Value = "削除"
+                .Item(ColumnIndexType.分類, index).Value = MyProjectData.FloorList(index).DataOrder
+                .Item(ColumnIndexType.名称, index).Value = MyProjectData.FloorList(index).DataName
+                .Item(ColumnIndexType.同下, index).Value = MyProjectData.FloorList(index).PathCheck
+                .Item(ColumnIndexType.パス, index).Value = MyProjectData.FloorList(index).PathValue
+                .Item(ColumnIndexType.参照, index).Value = "参照"
+                .Item(ColumnIndexType.削除, index).Value = "削除"
             Next
             CommonGui.JustGridView(DgvFloor, DISPLAY_FLOOR)
         End With
@@ -866,11 +845,11 @@ Public Class FormWizard
             .Rows.Clear()
             For index As Integer = 0 To MyProjectData.CrudeList.Count - 1
                 .Rows.Add()
-                .Item(0, index).Value = MyProjectData.CrudeList(index).DataName
-                .Item(1, index).Value = False
-                .Item(2, index).Value = MyProjectData.CrudeList(index).PathValue
-                .Item(3, index).Value = "参照"
-                .Item(5, index).Value = "削除"
+                .Item(ColumnIndexType.名称, index).Value = MyProjectData.CrudeList(index).DataName
+                .Item(ColumnIndexType.同下, index).Value = False
+                .Item(ColumnIndexType.パス, index).Value = MyProjectData.CrudeList(index).PathValue
+                .Item(ColumnIndexType.参照, index).Value = "参照"
+                .Item(ColumnIndexType.削除, index).Value = "削除"
             Next
             CommonGui.JustGridView(DgvCrude, DISPLAY_CRUDE)
         End With
@@ -1076,13 +1055,13 @@ Public Class FormWizard
     Private Sub ModifyFloor(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String, ByVal isBottom As Boolean)
         Dim iRow As Integer = InsertFloor(dgv, order, name)
         If isBottom Then
-            dgv(1, iRow).ReadOnly = True
+            dgv(ColumnIndexType.同下, iRow).ReadOnly = True
             ' Written only when it changes: Mono raises CellValueChanged for an unchanged value
             ' too, and a row such as 1F is set while rows above it are still to be added, so the
             ' write would reach another row of DgvHeight.
-            If CBool(dgv(1, iRow).Value) Then dgv(1, iRow).Value = False
+            If CBool(dgv(ColumnIndexType.同下, iRow).Value) Then dgv(ColumnIndexType.同下, iRow).Value = False
         Else
-            dgv(1, iRow).ReadOnly = False
+            dgv(ColumnIndexType.同下, iRow).ReadOnly = False
         End If
     End Sub
 
@@ -1093,12 +1072,12 @@ Public Class FormWizard
     Private Sub ModifyHeight(ByVal dgv As DataGridView, ByVal order As String, ByVal name As String, ByVal isBottom As Boolean)
         Dim iRow As Integer = InsertFloor(dgv, order, name)
         If isBottom Then
-            dgv(1, iRow).Tag = True
-            dgv(1, iRow).ReadOnly = True
-            dgv(1, iRow).Value = False
+            dgv(ColumnIndexType.同下, iRow).Tag = True
+            dgv(ColumnIndexType.同下, iRow).ReadOnly = True
+            dgv(ColumnIndexType.同下, iRow).Value = False
         Else
-            dgv(1, iRow).Tag = False
-            dgv(1, iRow).ReadOnly = True
+            dgv(ColumnIndexType.同下, iRow).Tag = False
+            dgv(ColumnIndexType.同下, iRow).ReadOnly = True
         End If
     End Sub
 
