@@ -276,7 +276,7 @@ Public Class FormExport
 
             '分類フィールターの選択
             If (Me.ComboBox1.SelectedIndex >= 1) Then
-                ' This is a string comparison against the selected item. Project names are the
+                ' This is a string comparison against the selected item. Classification names are the
                 ' only content of the other items.
                 If myProject.ClassfyName <> Me.ComboBox1.Items(Me.ComboBox1.SelectedIndex) Then
                     Continue For
